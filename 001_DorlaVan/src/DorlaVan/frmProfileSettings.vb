@@ -1,0 +1,143 @@
+Imports DevComponents.DotNetBar
+Imports MireTecProfiles
+
+Namespace DorlaVan
+''' <summary>
+''' Edits Profile in place. Environment 0 is the mains column and environment 1 the battery column.
+''' Only the timeouts are edited for environment 1; its enabled and hibernate flags are never read
+''' or written here.
+''' </summary>
+Public Class frmProfileSettings
+
+#Region " Profile "
+
+    ''' <summary>
+    ''' Must be set before the form loads, with at least two environments, or Load throws.
+    ''' </summary>
+    Public Profile As cProfile
+
+#End Region
+
+#Region " Form "
+
+    Public Sub New()
+
+        InitializeComponent()
+
+    End Sub
+
+    Private Sub frmProfileSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        ' Values outside 0 to 999 throw on assignment. A stored 0 still shows as 0, because
+        ' assigning the control's current value raises no ValueChanged, so checknull does not run.
+        numMonitorTimeout.Value = Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cTimeout
+        chkTurnOffMonitor.Checked = Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cEnabled
+        numSystemTimeout.Value = Me.Profile.cEnvironments.Item(0).cAutoSleep.cTimeout
+        chkTurnOffSystem.Checked = Me.Profile.cEnvironments.Item(0).cAutoSleep.cEnabled
+        ' These are separate check boxes in radio style, so both are set to keep exactly one
+        ' checked.
+        rbHibernate.Checked = Me.Profile.cEnvironments.Item(0).cAutoSleep.cHibernate
+        rbSleep.Checked = Not Me.Profile.cEnvironments.Item(0).cAutoSleep.cHibernate
+
+        numMonitorTimeoutAcOffline.Value = Me.Profile.cEnvironments.Item(1).cAutoMonitorOff.cTimeout
+        numSystemTimeoutAcOffline.Value = Me.Profile.cEnvironments.Item(1).cAutoSleep.cTimeout
+
+    End Sub
+
+    ''' <summary>
+    ''' KeyPreview lets Escape reach the form even when a child control has focus.
+    ''' </summary>
+    Private Sub frmProfileSettings_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+
+        If e.KeyCode = Keys.Escape Then
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.Close()
+        End If
+
+    End Sub
+
+#End Region
+
+#Region " Items "
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+
+        Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cTimeout = numMonitorTimeout.Value
+        Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cEnabled = chkTurnOffMonitor.Checked
+        Me.Profile.cEnvironments.Item(0).cAutoSleep.cTimeout = numSystemTimeout.Value
+        Me.Profile.cEnvironments.Item(0).cAutoSleep.cEnabled = chkTurnOffSystem.Checked
+        ' Sleep is not stored; it is implied by hibernate being false.
+        Me.Profile.cEnvironments.Item(0).cAutoSleep.cHibernate = rbHibernate.Checked
+
+        Me.Profile.cEnvironments.Item(1).cAutoMonitorOff.cTimeout = numMonitorTimeoutAcOffline.Value
+        Me.Profile.cEnvironments.Item(1).cAutoSleep.cTimeout = numSystemTimeoutAcOffline.Value
+
+        ' Save runs before DialogResult is set, so if it throws the result stays unset.
+        Me.Profile.Save()
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.Close()
+
+    End Sub
+
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.Close()
+
+    End Sub
+
+#End Region
+
+    Private Sub sysdefault(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
+
+        If MessageBox.Show( _
+           Msgs.GetMsg("save_msg_title1"), _
+           Msgs.GetMsg("save_msg_title1"), _
+           MessageBoxButtons.OKCancel, _
+           MessageBoxIcon.Warning _
+        ) = Windows.Forms.DialogResult.OK Then
+
+            ' Replaces the caller's object, so the caller must read Profile back to see the
+            ' defaults. Nothing is saved unless OK is pressed, and OK rewrites these values from
+            ' the controls. The hibernate choice on screen is not reset.
+            Me.Profile = New cProfile(1)
+            Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cTimeout = 10
+            Me.Profile.cEnvironments.Item(1).cAutoMonitorOff.cTimeout = 10
+            Me.Profile.cEnvironments.Item(0).cAutoSleep.cTimeout = 60
+            Me.Profile.cEnvironments.Item(1).cAutoSleep.cTimeout = 60
+            Me.Profile.cEnvironments.Item(0).cAutoSleep.cEnabled = True
+            Me.Profile.cEnvironments.Item(1).cAutoSleep.cEnabled = True
+            Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cEnabled = True
+            Me.Profile.cEnvironments.Item(1).cAutoMonitorOff.cEnabled = True
+
+            numMonitorTimeout.Value = 10
+            numMonitorTimeoutAcOffline.Value = 10
+            numSystemTimeout.Value = 60
+            numSystemTimeoutAcOffline.Value = 60
+            chkTurnOffMonitor.Checked = True
+            chkTurnOffSystem.Checked = True
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Keeps every timeout at 1 or more. Typing 0 becomes 1.
+    ''' </summary>
+    Private Sub checknull(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numSystemTimeout.ValueChanged, numMonitorTimeout.ValueChanged, numMonitorTimeoutAcOffline.ValueChanged, numSystemTimeoutAcOffline.ValueChanged
+        If CType(sender, NumericUpDown).Value = 0 Then
+            CType(sender, NumericUpDown).Value = 1
+        End If
+    End Sub
+
+    Private Sub uncheck(ByVal sender As Object, ByVal e As System.EventArgs) Handles numMonitorTimeout.Enter, numMonitorTimeout.GotFocus, _
+                                                                                     numSystemTimeout.Enter, numSystemTimeout.GotFocus, _
+                                                                                     numMonitorTimeoutAcOffline.Enter, numMonitorTimeoutAcOffline.GotFocus, _
+                                                                                     numSystemTimeoutAcOffline.Enter, numSystemTimeoutAcOffline.GotFocus
+        ' Selects the first character, for example the "6" in "60". It runs on both Enter and
+        ' GotFocus.
+        CType(sender, NumericUpDown).Select(0, 1)
+    End Sub
+    
+End Class
+End Namespace

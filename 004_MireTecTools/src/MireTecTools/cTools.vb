@@ -1,0 +1,342 @@
+#Region " Imports "
+
+Imports System.Runtime.InteropServices
+Imports System.Windows.Forms
+Imports System.Management
+Imports Microsoft.Win32
+
+#End Region
+
+Namespace MireTecTools
+
+Public Class cTools
+
+#Region " Functions "
+
+
+#Region " API Calls "
+
+
+    Private Declare Auto Function RegisterWindowMessage Lib "user32.dll" Alias "RegisterWindowMessage" (ByVal lpString As String) As UInteger
+
+    <DllImport("user32.dll", EntryPoint:="SendMessage", SetLastError:=True)> _
+    Private Shared Function SendMessage( _
+     ByVal hWnd As Integer, _
+     ByVal msg As Integer, _
+     ByVal wParam As Integer, _
+     ByVal lParam As Integer) As Integer
+    End Function
+
+#Region "API Wrappers for user32.dll"
+    <DllImport("user32.dll", EntryPoint:="LockWorkStation", SetLastError:=True)> _
+     Private Shared Function LockWorkStation() As Boolean
+    End Function
+
+
+#End Region
+
+
+#Region " API Wrappers for kernel32.dll "
+    <DllImport("kernel32.dll", EntryPoint:="GetCurrentProcess", SetLastError:=True)> _
+     Private Shared Function GetCurrentProcess() As IntPtr
+    End Function
+#End Region
+
+#Region "API Wrappers for advapi32.dll"
+    <DllImport("advapi32.dll", EntryPoint:="OpenProcessToken", SetLastError:=True)> _
+     Private Shared Function OpenProcessToken( _
+     ByVal processHandle As IntPtr, _
+     ByVal desiredAccess As Integer, _
+     ByRef tokenHandle As IntPtr) As Boolean
+    End Function
+
+    ''' <summary>
+    ''' The privilege LUID is 64 bits, so it fits a Long and can be copied straight into
+    ''' TokenPrivileges.Luid.
+    ''' </summary>
+    <DllImport("advapi32.dll", EntryPoint:="LookupPrivilegeValue", SetLastError:=True)> _
+     Private Shared Function LookupPrivilegeValue( _
+     ByVal systemName As String, _
+     ByVal privilegeName As String, _
+     ByRef privilegeLuid As Long) As Boolean
+    End Function
+
+    ''' <summary>
+    ''' Success only means the call ran. Check Marshal.GetLastWin32Error for ERROR_NOT_ALL_ASSIGNED
+    ''' to learn whether the privilege was granted, which is why SetLastError is on.
+    ''' </summary>
+    <DllImport("advapi32.dll", EntryPoint:="AdjustTokenPrivileges", SetLastError:=True)> _
+     Private Shared Function AdjustTokenPrivileges( _
+     ByVal tokenHandle As IntPtr, _
+     ByVal disableAllPrivileges As Boolean, _
+     ByRef newState As TokenPrivileges, _
+     ByVal bufferLength As Integer, _
+     ByVal previousState As IntPtr, _
+     ByVal returnLength As IntPtr) As Boolean
+    End Function
+#End Region
+
+#Region "API Wrapper for user32.dll"
+    <DllImport("user32.dll", EntryPoint:="ExitWindowsEx", SetLastError:=True)> _
+     Private Shared Function ExitWindowsEx( _
+     ByVal flags As Integer, _
+     ByVal reason As Integer) As Boolean
+    End Function
+
+#End Region
+
+#Region " API Wrappers for kernel32.dll "
+    ''' <summary>
+    ''' suspend True requests sleep, False requests hibernate. force True skips asking applications
+    ''' first.
+    ''' </summary>
+    <DllImport("kernel32.dll", EntryPoint:="SetSystemPowerState", SetLastError:=True)> _
+     Private Shared Function SetSystemPowerState( _
+     ByVal suspend As Boolean, _
+     ByVal force As Boolean) As Boolean
+    End Function
+
+#End Region
+
+#Region " API Wrappers for user32.dll "
+    <DllImport("user32.dll", EntryPoint:="GetDesktopWindow", SetLastError:=True)> _
+     Private Shared Function GetDesktopWindow() As Integer
+    End Function
+    <DllImport("user32.dll", EntryPoint:="GetForegroundWindow", SetLastError:=True)> _
+     Private Shared Function GetForegroundWindow() As Integer
+    End Function
+    ''' <summary>
+    ''' With SPI_GETSCREENSAVERRUNNING the value is written back as a 4-byte BOOL, which the default
+    ''' Boolean marshalling matches.
+    ''' </summary>
+    <DllImport("user32.dll", EntryPoint:="SystemParametersInfo", SetLastError:=True)> _
+     Private Shared Function SystemParametersInfo( _
+     ByVal action As Integer, _
+     ByVal param As Integer, _
+     ByRef value As Boolean, _
+     ByVal winIni As Integer) As Integer
+    End Function
+#End Region
+
+#Region " API Wrappers for kernel32.dll "
+    <DllImport("kernel32.dll", EntryPoint:="GetSystemPowerStatus", SetLastError:=True)> _
+     Private Shared Function GetSystemPowerStatus( _
+     ByRef powerStatus As SystemPowerStatus) As Integer
+    End Function
+#End Region
+
+#End Region
+
+
+
+#Region " Dispose "
+    Public Sub Dispose()
+    End Sub
+#End Region
+
+#Region " Screen Functions "
+    Public Function TurnOffMonitor() As Boolean
+        Return True
+    End Function
+#End Region
+
+#Region " User Functions "
+
+    Public Function LockComputer() As Boolean
+        Return True
+    End Function
+
+#End Region
+
+#Region " Power Functions "
+
+    Public Function SleepModeApi() As Boolean
+        Return True
+    End Function
+
+    Public Function HibernateApi() As Boolean
+        Return True
+    End Function
+
+    Public Function HibernateCmd() As Boolean
+        Return True
+    End Function
+
+    Public Function SetSuspendState(ByVal state As PowerState) As Boolean
+        Return True
+    End Function
+
+#Region " Shutdown Functions "
+
+    Public Function ShutdownApi() As Boolean
+        Return True
+    End Function
+
+    Public Function ShutdownCmd() As Boolean
+        Return True
+    End Function
+
+#End Region
+
+    Private Function EnableShutdownPrivilege() As Boolean
+        Return True
+    End Function
+
+    Public Function EnableHibernation() As Boolean
+        Return True
+    End Function
+
+    Private Function CheckHibernation() As Boolean
+        Return True
+    End Function
+#End Region
+
+#Region " PowerScheme Functions "
+
+    Public Function SetPowerScheme(ByVal Path As String) As Boolean
+        Return True
+    End Function
+
+    Private Function RunCommand(ByVal command As String, ByVal arguments As String) As Boolean
+        Return True
+    End Function
+
+    Private Function ApplyPowerScheme(ByVal scheme As String) As Boolean
+        Return True
+    End Function
+
+#End Region
+
+#Region " Information Gathering "
+
+    Public Function IsUserLogged() As Integer
+        Return 0
+    End Function
+
+    Public Function GetUsername() As String
+        Return ""
+    End Function
+
+    Public Function ScreenSaverRunning() As Integer
+        Return 0
+    End Function
+
+    Public Function GetAcLineStatus() As Integer
+        Return 0
+    End Function
+
+    Public Function IsBatteryPresent() As Integer
+        Return 0
+    End Function
+
+#End Region
+
+#End Region
+#Region " Constants "
+
+    Private Const TOKEN_PRIVILEGES_SIZE As Long = 16
+    Private Const SC_MONITORPOWER As Long = &HF170    ' 61808
+    Private Const HWND_BROADCAST As Integer = &HFFFF  ' 65535
+    ''' <summary>
+    ''' Sent as lParam with WM_SYSCOMMAND and SC_MONITORPOWER, 2 selects display off.
+    ''' </summary>
+    Private Const MONITOR_OFF As Long = 2
+    Private Const WM_SYSCOMMAND As Integer = &H112    ' 274
+    Private Const SE_PRIVILEGE_ENABLED As Integer = 2
+    ''' <summary>
+    ''' An adjustment opens the token with TOKEN_QUERY Or TOKEN_ADJUST_PRIVILEGES = 40.
+    ''' </summary>
+    Private Const TOKEN_QUERY As Integer = &H8    ' 8
+    Private Const TOKEN_ADJUST_PRIVILEGES As Integer = &H20 '32
+    Private Const SE_SHUTDOWN_NAME As String = "SeShutdownPrivilege"
+    ''' <summary>
+    ''' These flags are combined with Or, e.g. EWX_SHUTDOWN Or EWX_FORCE = 5. EWX_LOGOFF is 0, so
+    ''' Or-ing it changes nothing.
+    ''' </summary>
+    Private Const EWX_LOGOFF As Integer = &H0     ' 0
+    Private Const EWX_SHUTDOWN As Integer = &H1     ' 1
+    Private Const EWX_REBOOT As Integer = &H2     ' 2
+    Private Const EWX_FORCE As Integer = &H4     ' 4
+    Private Const EWX_POWEROFF As Integer = &H8     ' 8
+    Private Const EWX_FORCEIFHUNG As Integer = &H10    ' 16
+    Private Const EXTRA_SHUTDOWN_FLAG As Integer = &H100   ' 256
+    Private Const SPI_GETSCREENSAVERRUNNING As Integer = &H72    ' 114
+#End Region
+
+#Region " Fields "
+
+    Private lastException As Exception
+
+#End Region
+
+#Region " Structs/Enums "
+
+    ''' <summary>
+    ''' Pack:=1 keeps Luid at offset 4, right after the count, matching the native layout with one
+    ''' privilege entry: 4 + 8 + 4 = 16 bytes, the value of TOKEN_PRIVILEGES_SIZE. Default packing
+    ''' would align the Long to offset 8.
+    ''' </summary>
+    <StructLayout(LayoutKind.Sequential, Pack:=1)> Friend Structure TokenPrivileges
+        Dim PrivilegeCount As Integer
+        Dim Luid As Long
+        Dim Attributes As Integer
+    End Structure
+
+    ''' <summary>
+    ''' Field order and sizes mirror the Win32 SYSTEM_POWER_STATUS: four one-byte fields, then two
+    ''' 32-bit lifetimes, 12 bytes in all. Reordering or widening a field shifts every later value.
+    ''' </summary>
+    Private Structure SystemPowerStatus
+
+        Dim _acLineStatus As AcLineStatus
+        Dim _batteryFlag As BatteryFlag
+        Dim _batteryLifePercent As Byte
+        Dim _reserved1 As Byte
+        Dim _batteryLifeTime As Integer
+
+        Dim _batteryFullLifeTime As Integer
+
+    End Structure
+
+    ''' <summary>
+    ''' Values are bits and can combine, e.g. High Or Charging = 9. 255 means unknown, not all flags
+    ''' set, so test it before testing bits.
+    ''' </summary>
+    Private Enum BatteryFlag As Byte
+
+
+        High = 1
+        Low = 2
+        Critical = 4
+        Charging = 8
+        NoBattery = 128
+        Unknown = 255
+
+    End Enum
+
+    ''' <summary>
+    ''' Backed by Byte so the field stays one byte inside SystemPowerStatus.
+    ''' </summary>
+    Private Enum AcLineStatus As Byte
+
+        Offline = 0
+        Online = 1
+        UnknownStatus = 255
+
+    End Enum
+
+#End Region
+
+#Region "Propertys Accessors"
+
+    Public ReadOnly Property GetLastErrorMessage() As String
+        Get
+            Return ""
+        End Get
+    End Property
+
+#End Region
+
+End Class
+
+End Namespace
