@@ -41,6 +41,32 @@ Public Class frmScreenSaver
         Application.Exit()
     End Sub
 
+    ''' <summary>
+    ''' Covers the whole desktop, records the visible rectangle and starts the timer.
+    ''' </summary>
+    Private Sub frmScreenSaver_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim l_Bounds As System.Drawing.Rectangle = Rectangle.Empty
+        For Each l_Screen As Screen In Screen.AllScreens
+            l_Bounds = System.Drawing.Rectangle.Union(l_Bounds, l_Screen.Bounds)
+        Next
+        Me.Bounds = l_Bounds
+        m_VisibleRect = l_Bounds
+        tmrMain.Start()
+    End Sub
+
+    ''' <summary>
+    ''' The first event only records where the mouse is; a later move to another position ends the
+    ''' program.
+    ''' </summary>
+    Private Sub frmScreenSaver_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If Not m_IsActive Then
+            m_MouseLocation = e.Location
+            m_IsActive = True
+        ElseIf e.Location <> m_MouseLocation Then
+            Application.Exit()
+        End If
+    End Sub
+
     Private Sub tmrMain_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrMain.Tick
         Dim r As New Random
         ' Random.Next(n) returns 0 to n-1, so each coordinate stays within the tracked rectangle's

@@ -49,7 +49,7 @@ Module mPublic
                 ' but by using "Sub Main" instead we can get at
                 ' the command-line arguments.
                 Dim frm As New frmScreenSaver
-                frmScreenSaver.ShowDialog()
+                frm.ShowDialog()
             End If
 
         End If
