@@ -131,19 +131,31 @@ Public Class cTools
 
 #Region " Dispose "
     Public Sub Dispose()
+        lastException = Nothing
     End Sub
 #End Region
 
 #Region " Screen Functions "
     Public Function TurnOffMonitor() As Boolean
-        Return True
+        Try
+            SendMessage(HWND_BROADCAST, WM_SYSCOMMAND, CInt(SC_MONITORPOWER), CInt(MONITOR_OFF))
+            Return True
+        Catch ex As Exception
+            lastException = ex
+            Return False
+        End Try
     End Function
 #End Region
 
 #Region " User Functions "
 
     Public Function LockComputer() As Boolean
-        Return True
+        Try
+            Return LockWorkStation()
+        Catch ex As Exception
+            lastException = ex
+            Return False
+        End Try
     End Function
 
 #End Region
@@ -151,82 +163,175 @@ Public Class cTools
 #Region " Power Functions "
 
     Public Function SleepModeApi() As Boolean
-        Return True
+        Return SetSuspendState(PowerState.Suspend)
     End Function
 
     Public Function HibernateApi() As Boolean
-        Return True
+        Return SetSuspendState(PowerState.Hibernate)
     End Function
 
     Public Function HibernateCmd() As Boolean
-        Return True
+        Return RunCommand("shutdown.exe", "/h")
     End Function
 
     Public Function SetSuspendState(ByVal state As PowerState) As Boolean
-        Return True
+        Try
+            Return SetSystemPowerState(state = PowerState.Suspend, False)
+        Catch ex As Exception
+            lastException = ex
+            Return False
+        End Try
     End Function
 
 #Region " Shutdown Functions "
 
     Public Function ShutdownApi() As Boolean
-        Return True
+        Try
+            If Not EnableShutdownPrivilege() Then Return False
+            Return ExitWindowsEx(EWX_SHUTDOWN Or EWX_POWEROFF Or EWX_FORCEIFHUNG, 0)
+        Catch ex As Exception
+            lastException = ex
+            Return False
+        End Try
     End Function
 
     Public Function ShutdownCmd() As Boolean
-        Return True
+        Return RunCommand("shutdown.exe", "/s /t 0")
     End Function
 
 #End Region
 
     Private Function EnableShutdownPrivilege() As Boolean
-        Return True
+        Try
+            Dim l_Token As IntPtr = IntPtr.Zero
+            Dim l_Privileges As New TokenPrivileges
+            If Not OpenProcessToken(GetCurrentProcess(), TOKEN_ADJUST_PRIVILEGES Or TOKEN_QUERY, l_Token) Then Return False
+            If Not LookupPrivilegeValue(Nothing, SE_SHUTDOWN_NAME, l_Privileges.Luid) Then Return False
+            l_Privileges.PrivilegeCount = 1
+            l_Privileges.Attributes = SE_PRIVILEGE_ENABLED
+            Return AdjustTokenPrivileges(l_Token, False, l_Privileges, CInt(TOKEN_PRIVILEGES_SIZE), IntPtr.Zero, IntPtr.Zero)
+        Catch ex As Exception
+            lastException = ex
+            Return False
+        End Try
     End Function
 
     Public Function EnableHibernation() As Boolean
-        Return True
+        If CheckHibernation() Then Return True
+        Return RunCommand("powercfg.exe", "/hibernate on")
     End Function
 
+    ''' <summary>
+    ''' True when Windows reports hibernation as enabled (HKLM ...\Control\Power, HibernateEnabled = 1).
+    ''' </summary>
     Private Function CheckHibernation() As Boolean
-        Return True
+        Try
+            Using l_Key As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Power\", False)
+                Return l_Key IsNot Nothing AndAlso CInt(l_Key.GetValue("HibernateEnabled", 0)) = 1
+            End Using
+        Catch ex As Exception
+            lastException = ex
+            Return False
+        End Try
     End Function
 #End Region
 
 #Region " PowerScheme Functions "
 
+    ''' <summary>
+    ''' Imports the power scheme file at Path and makes it the active one; the scheme's name is the
+    ''' file name without its extension.
+    ''' </summary>
     Public Function SetPowerScheme(ByVal Path As String) As Boolean
-        Return True
+        If Not RunCommand("powercfg.exe", "/import """ & Path & """") Then Return False
+        Return ApplyPowerScheme(System.IO.Path.GetFileNameWithoutExtension(Path))
     End Function
 
+    ''' <summary>
+    ''' Runs the command hidden and waits for it; True when it exits with 0.
+    ''' </summary>
     Private Function RunCommand(ByVal command As String, ByVal arguments As String) As Boolean
-        Return True
+        Try
+            Dim l_Info As New ProcessStartInfo(command, arguments)
+            l_Info.UseShellExecute = False
+            l_Info.CreateNoWindow = True
+            Using l_Process As Process = Process.Start(l_Info)
+                l_Process.WaitForExit()
+                Return l_Process.ExitCode = 0
+            End Using
+        Catch ex As Exception
+            lastException = ex
+            Return False
+        End Try
     End Function
 
     Private Function ApplyPowerScheme(ByVal scheme As String) As Boolean
-        Return True
+        Return RunCommand("powercfg.exe", "/setactive """ & scheme & """")
     End Function
 
 #End Region
 
 #Region " Information Gathering "
 
+    ''' <summary>
+    ''' 1 when a user is logged on, 0 when none, -1 on failure.
+    ''' </summary>
     Public Function IsUserLogged() As Integer
-        Return 0
+        Dim l_Name As String = GetUsername()
+        If l_Name Is Nothing Then Return -1
+        Return If(l_Name = "", 0, 1)
     End Function
 
     Public Function GetUsername() As String
-        Return ""
+        Try
+            Return Environment.UserName
+        Catch ex As Exception
+            lastException = ex
+            Return Nothing
+        End Try
     End Function
 
+    ''' <summary>
+    ''' 1 while a screen saver runs, 0 when none does, -1 on failure.
+    ''' </summary>
     Public Function ScreenSaverRunning() As Integer
-        Return 0
+        Try
+            Dim l_Running As Boolean = False
+            If SystemParametersInfo(SPI_GETSCREENSAVERRUNNING, 0, l_Running, 0) = 0 Then Return -1
+            Return If(l_Running, 1, 0)
+        Catch ex As Exception
+            lastException = ex
+            Return -1
+        End Try
     End Function
 
+    ''' <summary>
+    ''' 0 on battery, 1 on mains, 255 unknown, -1 on failure.
+    ''' </summary>
     Public Function GetAcLineStatus() As Integer
-        Return 0
+        Try
+            Dim l_Status As New SystemPowerStatus
+            If GetSystemPowerStatus(l_Status) = 0 Then Return -1
+            Return l_Status._acLineStatus
+        Catch ex As Exception
+            lastException = ex
+            Return -1
+        End Try
     End Function
 
+    ''' <summary>
+    ''' 1 with a battery, 0 without, -1 when unknown or on failure.
+    ''' </summary>
     Public Function IsBatteryPresent() As Integer
-        Return 0
+        Try
+            Dim l_Status As New SystemPowerStatus
+            If GetSystemPowerStatus(l_Status) = 0 Then Return -1
+            If l_Status._batteryFlag = BatteryFlag.Unknown Then Return -1
+            Return If((l_Status._batteryFlag And BatteryFlag.NoBattery) = BatteryFlag.NoBattery, 0, 1)
+        Catch ex As Exception
+            lastException = ex
+            Return -1
+        End Try
     End Function
 
 #End Region
@@ -331,7 +436,8 @@ Public Class cTools
 
     Public ReadOnly Property GetLastErrorMessage() As String
         Get
-            Return ""
+            If lastException Is Nothing Then Return ""
+            Return lastException.Message
         End Get
     End Property
 

@@ -9,32 +9,90 @@ Partial Public Class cApplicationSensor : Inherits cSensor
   Public Applications As ArrayList
   Private s_strAppFile As String
 
+  ''' <summary>
+  ''' The tracked-application list, under CommonApplicationData\MireTec, read by the agent and
+  ''' written by DorlaVan.
+  ''' </summary>
+  Public Sub New(ByVal Logger As cLogger)
+    MyBase.New("Application", Logger)
+    Applications = New ArrayList
+    s_strAppFile = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\MireTec\applications.xml"
+  End Sub
+
 #Region "init"
   Public Overrides Function Initialize() As Boolean
-    Return True
+    Return LoadApplications()
   End Function
+
+  ''' <summary>
+  ''' Active while any tracked application in use is running.
+  ''' </summary>
   Public Overrides Function IsActive() As Boolean
-    Return True
+    For Each a As cApplication In Applications
+      If a.IsActive() Then Return True
+    Next
+    Return False
   End Function
   Public Overrides Sub Dispose()
-
+    Applications.Clear()
   End Sub
 #End Region
 
+  ''' <summary>
+  ''' A missing file is an empty list.
+  ''' </summary>
   Public Function LoadApplications() As Boolean
-    Return True
+    Applications.Clear()
+    Try
+      If Not System.IO.File.Exists(s_strAppFile) Then Return True
+      Dim l_Xml As New System.Xml.XmlDocument
+      l_Xml.Load(s_strAppFile)
+      For Each l_Node As System.Xml.XmlElement In l_Xml.SelectNodes("/Applications/Application")
+        Applications.Add(New cApplication(l_Node.GetAttribute("Use") = "True", l_Node.GetAttribute("Name"), l_Node.GetAttribute("ProcessName"), l_Node.GetAttribute("CheckActivity") = "True", l_Node.GetAttribute("Kill")))
+      Next
+      Return True
+    Catch ex As Exception
+      LogError("LoadApplications", ex)
+      Return False
+    End Try
   End Function
   Public Function SaveApplications() As Boolean
-    Return True
+    Try
+      Dim l_Xml As New System.Xml.XmlDocument
+      Dim l_Root As System.Xml.XmlElement = l_Xml.CreateElement("Applications")
+      l_Xml.AppendChild(l_Root)
+      For Each a As cApplication In Applications
+        Dim l_Node As System.Xml.XmlElement = l_Xml.CreateElement("Application")
+        l_Node.SetAttribute("Use", a.Use.ToString())
+        l_Node.SetAttribute("Name", a.Name)
+        l_Node.SetAttribute("ProcessName", a.ProcessName)
+        l_Node.SetAttribute("CheckActivity", a.CheckActivity.ToString())
+        l_Node.SetAttribute("Kill", a.Kill)
+        l_Root.AppendChild(l_Node)
+      Next
+      System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(s_strAppFile))
+      l_Xml.Save(s_strAppFile)
+      Return True
+    Catch ex As Exception
+      LogError("SaveApplications", ex)
+      Return False
+    End Try
   End Function
 
+  ''' <summary>
+  ''' Returns the new application's index.
+  ''' </summary>
   Public Function AddApplication(ByVal a As cApplication) As Integer
-    Return 0
+    Return Applications.Add(a)
   End Function
   Public Function RemoveApplication(ByVal Index As Integer) As Boolean
+    If Index < 0 OrElse Index >= Applications.Count Then Return False
+    Applications.RemoveAt(Index)
     Return True
   End Function
   Public Function ChangeApplication(ByVal Index As Integer, ByVal a As cApplication) As Boolean
+    If Index < 0 OrElse Index >= Applications.Count Then Return False
+    Applications(Index) = a
     Return True
   End Function
 

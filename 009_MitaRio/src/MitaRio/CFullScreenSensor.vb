@@ -42,22 +42,60 @@ Partial Public Class cFullScreenSensor : Inherits cSensor
   Private s_dOffset As Double
 #End Region
 
+  ''' <summary>
+  ''' Pixels a window may fall short of each screen edge and still count as covering it.
+  ''' </summary>
+  Private Const FULLSCREEN_OFFSET As Double = 2
+
+  Public Sub New(ByVal Logger As cLogger)
+    MyBase.New("FullScreen", Logger)
+  End Sub
+
 #Region "detection"
+  ''' <summary>
+  ''' True when the foreground window belongs to another process than iProc, is not the desktop and
+  ''' covers the whole primary screen.
+  ''' </summary>
   Private Function IsFullscreen(ByVal iProc As Integer) As Boolean
-    Return True
+    Dim l_Window As Integer = GetForegroundWindow()
+    If l_Window = 0 OrElse l_Window = GetDesktopWindow() Then Return False
+
+    Dim l_Proc As Int32 = 0
+    GetWindowThreadProcessId(New IntPtr(l_Window), l_Proc)
+    If l_Proc = iProc Then Return False
+
+    Dim l_Rect As New NativeRect
+    If Not GetWindowRect(New IntPtr(l_Window), l_Rect) Then Return False
+    Dim l_Screen As Rectangle = System.Windows.Forms.Screen.PrimaryScreen.Bounds
+    Return l_Rect.Left <= l_Screen.Left + s_dOffset AndAlso l_Rect.Top <= l_Screen.Top + s_dOffset _
+      AndAlso l_Rect.Right >= l_Screen.Right - s_dOffset AndAlso l_Rect.Bottom >= l_Screen.Bottom - s_dOffset
   End Function
 #End Region
 
 #Region "init"
   Public Overrides Function Initialize() As Boolean
+    s_xTools = New cTools
+    s_iProc = Process.GetCurrentProcess().Id
+    s_dOffset = FULLSCREEN_OFFSET
     Return True
   End Function
 
+  ''' <summary>
+  ''' Active while another program fills the screen (a film, a presentation, a game), unless it is a
+  ''' screen saver.
+  ''' </summary>
   Public Overrides Function IsActive() As Boolean
-    Return True
+    Try
+      Return IsFullscreen(s_iProc) AndAlso s_xTools.ScreenSaverRunning() <> 1
+    Catch ex As Exception
+      LogError("IsActive", ex)
+      Return False
+    End Try
   End Function
 
   Public Overrides Sub Dispose()
+    If s_xTools IsNot Nothing Then s_xTools.Dispose()
+    s_xTools = Nothing
   End Sub
 #End Region
 End Class

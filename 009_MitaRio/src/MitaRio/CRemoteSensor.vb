@@ -1,6 +1,10 @@
 Namespace MitaRio
 Partial Public Class cRemoteSensor : Inherits cSensor
 
+  Public Sub New(ByVal Logger As RenvoVan.cLogger)
+    MyBase.New("Remote", Logger)
+  End Sub
+
   Public Overrides Sub Dispose()
   End Sub
 
@@ -8,8 +12,11 @@ Partial Public Class cRemoteSensor : Inherits cSensor
     Return True
   End Function
 
+  ''' <summary>
+  ''' Active while the desktop is used through a remote session.
+  ''' </summary>
   Public Overrides Function IsActive() As Boolean
-    Return True
+    Return SystemInformation.TerminalServerSession
   End Function
 End Class
 End Namespace

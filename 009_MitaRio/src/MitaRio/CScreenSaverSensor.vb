@@ -10,20 +10,32 @@ Partial Public Class cScreenSaverSensor : Inherits cSensor
   Private s_xTools As cTools
   Private s_bScreenSaverOnDelay As Boolean
 
+  Public Sub New(ByVal Logger As cLogger)
+    MyBase.New("ScreenSaver", Logger)
+  End Sub
+
   Private Function IsScreensaverRunning() As Boolean
-    Return True
+    Return s_xTools.ScreenSaverRunning() = 1
   End Function
 
 #Region "init"
   Public Overrides Function Initialize() As Boolean
-    Return True
+    s_xTools = New cTools
+    s_bScreenSaverOnDelay = False
+    Return s_xTools.ScreenSaverRunning() >= 0
   End Function
 
+  ''' <summary>
+  ''' Active while a screen saver runs.
+  ''' </summary>
   Public Overrides Function IsActive() As Boolean
-    Return True
+    s_bScreenSaverOnDelay = IsScreensaverRunning()
+    Return s_bScreenSaverOnDelay
   End Function
 
   Public Overrides Sub Dispose()
+    If s_xTools IsNot Nothing Then s_xTools.Dispose()
+    s_xTools = Nothing
   End Sub
 #End Region
 End Class

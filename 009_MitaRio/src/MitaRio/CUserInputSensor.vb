@@ -36,13 +36,46 @@ Partial Public Class cUserInputSensor : Inherits cSensor
   End Function
 #End Region
 
+  ''' <summary>
+  ''' Milliseconds without input after which the user no longer counts as present.
+  ''' </summary>
+  Private Const IDLE_THRESHOLD As Integer = 60000
+  Private Const KEY_DOWN As Int16 = &H8000S
+  Private Const KEY_FIRST As Integer = &H8
+  Private Const KEY_LAST As Integer = &HFE
+
+  Public Sub New(ByVal Logger As cLogger)
+    MyBase.New("UserInput", Logger)
+  End Sub
+
 #Region "init"
   Public Overrides Function Initialize() As Boolean
-    Return True
+    Try
+      GetCursorPos(s_xPt)
+      Return True
+    Catch ex As Exception
+      LogError("Initialize", ex)
+      Return False
+    End Try
   End Function
 
+  ''' <summary>
+  ''' Active after recent input, a mouse move since the last round or a key held down.
+  ''' </summary>
   Public Overrides Function IsActive() As Boolean
-    Return True
+    Try
+      Dim l_Info As New LASTINPUTINFO
+      l_Info.cbSize = Marshal.SizeOf(l_Info)
+      If GetLastInputInfo(l_Info) AndAlso ((CLng(Environment.TickCount) - l_Info.dwTime) And &HFFFFFFFFL) < IDLE_THRESHOLD Then Return True
+      If CheckMouse() > 0 Then Return True
+      For l_Key As Integer = KEY_FIRST To KEY_LAST
+        If (GetAsyncKeyState(l_Key) And KEY_DOWN) = KEY_DOWN Then Return True
+      Next
+      Return False
+    Catch ex As Exception
+      LogError("IsActive", ex)
+      Return False
+    End Try
   End Function
 
   Public Overrides Sub Dispose()
@@ -50,8 +83,15 @@ Partial Public Class cUserInputSensor : Inherits cSensor
 #End Region
 
 #Region "mouse check"
+  ''' <summary>
+  ''' How far, in pixels, the cursor moved since the last check.
+  ''' </summary>
   Private Function CheckMouse() As Integer
-    Return 0
+    Dim l_Pt As New NativePoint
+    GetCursorPos(l_Pt)
+    Dim l_Moved As Integer = Math.Abs(l_Pt.X - s_xPt.X) + Math.Abs(l_Pt.Y - s_xPt.Y)
+    s_xPt = l_Pt
+    Return l_Moved
   End Function
 #End Region
 End Class
