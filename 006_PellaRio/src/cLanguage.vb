@@ -111,6 +111,13 @@ Public Class cLanguage
         Return value
     End Function
 
+    ''' <summary>
+    ''' The text for Key in the language file LoadLanguage read; the key itself when it has none.
+    ''' </summary>
+    Public Function TranslateString(ByVal Key As String) As String
+        Return GetText(Key)
+    End Function
+
     Public Function GetLanguangeItems() As ArrayList
         Dim LItems As ArrayList = New ArrayList
         ' Names are shown in the current language. Any Id other than EN or SI gives an empty list.

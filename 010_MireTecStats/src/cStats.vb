@@ -12,6 +12,11 @@ Public Class cStats
     Public Const STATE_SAVING = "saving"
     Public Const STATE_OFFLINE = "offline"
 
+    ''' <summary>
+    ''' The database the agent records into and DorlaVan reads, under CommonApplicationData\MireTec.
+    ''' </summary>
+    Public Shared ReadOnly DefaultPath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\MireTec\stats.db"
+
     Private s_Factory As SQLiteFactory = Nothing
     Private s_MachineStateLogPeer As MachineStateLogPeer = Nothing
     Private s_Stats As MachineStateLogStat = Nothing

@@ -41,20 +41,89 @@ Public Class cSettings
     Public MoneyPerKwh As Double
     Public CurrencySymbol As String
 
+    Public EnablePlugin As Boolean
+    Public EnableSaving As Boolean
+    Public MireTecUserName As String
+
     Private mSavedSettingsPath As String
 
+    ''' <summary>
+    ''' Defaults for a first start; Load replaces them with what the settings file holds.
+    ''' </summary>
     Public Sub New()
+        mSavedSettingsPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\MireTec\settings.xml"
+        LanguageId = "English"
+        CloseToTray = True
+        Opacity = 100
+        WattsPerHour = 25
+        KgCO2PerKwh = 0.5
+        TreesPerKwh = 0.02
+        MoneyPerKwh = 0.15
+        CurrencySymbol = "€"
+        EnablePlugin = True
+        EnableSaving = True
+        MireTecUserName = ""
     End Sub
 
+    ''' <summary>
+    ''' True when the settings file exists, so the program has run before.
+    ''' </summary>
+    Public ReadOnly Property Exists() As Boolean
+        Get
+            Return System.IO.File.Exists(mSavedSettingsPath)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Reads every field from the settings file, one element per field; a missing element keeps
+    ''' the field's value.
+    ''' </summary>
     Public Sub Load()
+        If Not Exists Then Exit Sub
+        Dim xml As New System.Xml.XmlDocument
+        xml.Load(mSavedSettingsPath)
+        For Each l_Field As System.Reflection.FieldInfo In GetType(cSettings).GetFields()
+            Dim l_Value As String = GetNodeValue(xml, l_Field.Name)
+            If l_Value IsNot Nothing Then
+                l_Field.SetValue(Me, Convert.ChangeType(l_Value, l_Field.FieldType, Globalization.CultureInfo.InvariantCulture))
+            End If
+        Next
     End Sub
 
+    ''' <summary>
+    ''' The text of /Settings/NodeName, or Nothing when the file has no such element.
+    ''' </summary>
     Private Function GetNodeValue(ByVal xml As System.Xml.XmlDocument, ByVal NodeName As String) As String
-        Return ""
+        Dim l_Node As System.Xml.XmlNode = xml.SelectSingleNode("/Settings/" & NodeName)
+        If l_Node Is Nothing Then Return Nothing
+        Return l_Node.InnerText
     End Function
 
     Public Sub Save()
+        Dim xml As New System.Xml.XmlDocument
+        Dim l_Root As System.Xml.XmlElement = xml.CreateElement("Settings")
+        xml.AppendChild(l_Root)
+        For Each l_Field As System.Reflection.FieldInfo In GetType(cSettings).GetFields()
+            l_Root.AppendChild(xml.CreateElement(l_Field.Name)).InnerText = Convert.ToString(l_Field.GetValue(Me), Globalization.CultureInfo.InvariantCulture)
+        Next
+        System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(mSavedSettingsPath))
+        xml.Save(mSavedSettingsPath)
     End Sub
+
+    ''' <summary>
+    ''' The settings the main window reads as its basic settings are these.
+    ''' </summary>
+    Public ReadOnly Property BasicSettings() As cSettings
+        Get
+            Return Me
+        End Get
+    End Property
+
+    Public ReadOnly Property MinimizeToTray() As Boolean
+        Get
+            Return CloseToTray
+        End Get
+    End Property
 
 End Class
 End Namespace

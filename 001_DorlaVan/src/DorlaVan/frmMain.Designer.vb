@@ -72,6 +72,10 @@ Partial Class frmMain
         Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column3 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.colAppIcon = New System.Windows.Forms.DataGridViewImageColumn()
+        Me.colAppName = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.colAppCPU = New System.Windows.Forms.DataGridViewCheckBoxColumn()
+        Me.colAppProfile = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.picLogo = New System.Windows.Forms.PictureBox()
         Me.mnuToolsLockComputer = New System.Windows.Forms.MenuItem()
         Me.btnCustomize2 = New DevComponents.DotNetBar.ButtonX()
@@ -100,7 +104,7 @@ Partial Class frmMain
         '
         'TrayMenu
         '
-        Me.TrayMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuShow, Me.mnuDiv2, Me.mnuDiv5, Me.mnuDiv1, Me.mnuDiv3, Me.mnuToolsLockComputer, Me.mnuToolsSleep, Me.mnuToolsHibernate, Me.mnuToolsTurnOffMonitor, Me.mnuDiv4, Me.mnuExit})
+        Me.TrayMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuShow, Me.mnuDiv2, Me.mnuDiv5, Me.mnuDiv1, Me.mnuPause, Me.mnuDiv3, Me.mnuToolsLockComputer, Me.mnuToolsSleep, Me.mnuToolsHibernate, Me.mnuToolsTurnOffMonitor, Me.mnuDiv4, Me.mnuExit, Me.mnuAbout})
         '
         'mnuShow
         '
@@ -267,6 +271,7 @@ Partial Class frmMain
         Me.TabControlPanel4.ColorSchemeStyle = DevComponents.DotNetBar.eDotNetBarStyle.Office2007
         Me.TabControlPanel4.Controls.Add(Me.lbMireTecOnline)
         Me.TabControlPanel4.Controls.Add(Me.lbLanguage)
+        Me.TabControlPanel4.Controls.Add(Me.cmbLanguage)
         Me.TabControlPanel4.Controls.Add(Me.chkRunMinimized)
         Me.TabControlPanel4.Controls.Add(Me.chkRunOnStartup)
         Me.TabControlPanel4.Controls.Add(Me.chkCloseToTray)
@@ -301,6 +306,7 @@ Partial Class frmMain
         'TabControlPanel3
         '
         Me.TabControlPanel3.ColorSchemeStyle = DevComponents.DotNetBar.eDotNetBarStyle.Office2007
+        Me.TabControlPanel3.Controls.Add(Me.dgvApplications)
         Me.TabControlPanel3.Controls.Add(Me.btnCustomize2)
         Me.TabControlPanel3.Controls.Add(Me.btnCustomize3)
         Me.TabControlPanel3.Controls.Add(Me.lbProfileClr1)
@@ -577,6 +583,8 @@ Partial Class frmMain
         Me.dgvApplications.ShowEditingIcon = False
         Me.dgvApplications.Size = New System.Drawing.Size(580, 400)
         Me.dgvApplications.TabIndex = 63
+        Me.dgvApplications.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colAppIcon, Me.colAppName, Me.colAppCPU, Me.colAppProfile})
+        Me.colAppName.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
         '
         'lbHelp
         '
@@ -934,6 +942,10 @@ Partial Class frmMain
     Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colAppIcon As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents colAppName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colAppCPU As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents colAppProfile As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents picLogo As System.Windows.Forms.PictureBox
     Friend WithEvents mnuToolsLockComputer As System.Windows.Forms.MenuItem
     Friend WithEvents btnCustomize2 As DevComponents.DotNetBar.ButtonX

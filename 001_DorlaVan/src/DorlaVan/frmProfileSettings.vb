@@ -3,16 +3,15 @@ Imports MireTecProfiles
 
 Namespace DorlaVan
 ''' <summary>
-''' Edits Profile in place. Environment 0 is the mains column and environment 1 the battery column.
-''' Only the timeouts are edited for environment 1; its enabled and hibernate flags are never read
-''' or written here.
+''' Edits Profile in place: the mains values and the battery (AC offline) timeouts. The form shows
+''' minutes; the profile keeps seconds.
 ''' </summary>
 Public Class frmProfileSettings
 
 #Region " Profile "
 
     ''' <summary>
-    ''' Must be set before the form loads, with at least two environments, or Load throws.
+    ''' Must be set before the form loads, or Load throws.
     ''' </summary>
     Public Profile As cProfile
 
@@ -28,19 +27,19 @@ Public Class frmProfileSettings
 
     Private Sub frmProfileSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' Values outside 0 to 999 throw on assignment. A stored 0 still shows as 0, because
+        ' Values outside 0 to 999 minutes throw on assignment. A stored 0 still shows as 0, because
         ' assigning the control's current value raises no ValueChanged, so checknull does not run.
-        numMonitorTimeout.Value = Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cTimeout
-        chkTurnOffMonitor.Checked = Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cEnabled
-        numSystemTimeout.Value = Me.Profile.cEnvironments.Item(0).cAutoSleep.cTimeout
-        chkTurnOffSystem.Checked = Me.Profile.cEnvironments.Item(0).cAutoSleep.cEnabled
+        numMonitorTimeout.Value = Me.Profile.MonitorPowedownTimeout \ 60
+        chkTurnOffMonitor.Checked = Me.Profile.MonitorPowerdown
+        numSystemTimeout.Value = Me.Profile.SystemPowerdownTimeout \ 60
+        chkTurnOffSystem.Checked = Me.Profile.SystemPowerdown
         ' These are separate check boxes in radio style, so both are set to keep exactly one
         ' checked.
-        rbHibernate.Checked = Me.Profile.cEnvironments.Item(0).cAutoSleep.cHibernate
-        rbSleep.Checked = Not Me.Profile.cEnvironments.Item(0).cAutoSleep.cHibernate
+        rbHibernate.Checked = Me.Profile.ShutdownMode = cProfile.ProfileShutdownMode.Hibernate
+        rbSleep.Checked = Not Me.Profile.ShutdownMode = cProfile.ProfileShutdownMode.Hibernate
 
-        numMonitorTimeoutAcOffline.Value = Me.Profile.cEnvironments.Item(1).cAutoMonitorOff.cTimeout
-        numSystemTimeoutAcOffline.Value = Me.Profile.cEnvironments.Item(1).cAutoSleep.cTimeout
+        numMonitorTimeoutAcOffline.Value = Me.Profile.MonitorPowedownTimeoutAcOffline \ 60
+        numSystemTimeoutAcOffline.Value = Me.Profile.SystemPowerdownTimeoutAcOffline \ 60
 
     End Sub
 
@@ -62,18 +61,21 @@ Public Class frmProfileSettings
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cTimeout = numMonitorTimeout.Value
-        Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cEnabled = chkTurnOffMonitor.Checked
-        Me.Profile.cEnvironments.Item(0).cAutoSleep.cTimeout = numSystemTimeout.Value
-        Me.Profile.cEnvironments.Item(0).cAutoSleep.cEnabled = chkTurnOffSystem.Checked
+        Me.Profile.MonitorPowedownTimeout = CInt(numMonitorTimeout.Value) * 60
+        Me.Profile.MonitorPowerdown = chkTurnOffMonitor.Checked
+        Me.Profile.SystemPowerdownTimeout = CInt(numSystemTimeout.Value) * 60
+        Me.Profile.SystemPowerdown = chkTurnOffSystem.Checked
         ' Sleep is not stored; it is implied by hibernate being false.
-        Me.Profile.cEnvironments.Item(0).cAutoSleep.cHibernate = rbHibernate.Checked
+        Me.Profile.ShutdownMode = If(rbHibernate.Checked, cProfile.ProfileShutdownMode.Hibernate, cProfile.ProfileShutdownMode.Standby)
 
-        Me.Profile.cEnvironments.Item(1).cAutoMonitorOff.cTimeout = numMonitorTimeoutAcOffline.Value
-        Me.Profile.cEnvironments.Item(1).cAutoSleep.cTimeout = numSystemTimeoutAcOffline.Value
+        Me.Profile.MonitorPowedownTimeoutAcOffline = CInt(numMonitorTimeoutAcOffline.Value) * 60
+        Me.Profile.SystemPowerdownTimeoutAcOffline = CInt(numSystemTimeoutAcOffline.Value) * 60
 
         ' Save runs before DialogResult is set, so if it throws the result stays unset.
-        Me.Profile.Save()
+        With MireTecProfiles.ProfileManager
+            .Profiles(.Profiles.IndexOf(.GetProfile(Me.Profile.Key))) = Me.Profile
+            .Save()
+        End With
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
 
@@ -100,15 +102,13 @@ Public Class frmProfileSettings
             ' Replaces the caller's object, so the caller must read Profile back to see the
             ' defaults. Nothing is saved unless OK is pressed, and OK rewrites these values from
             ' the controls. The hibernate choice on screen is not reset.
-            Me.Profile = New cProfile(1)
-            Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cTimeout = 10
-            Me.Profile.cEnvironments.Item(1).cAutoMonitorOff.cTimeout = 10
-            Me.Profile.cEnvironments.Item(0).cAutoSleep.cTimeout = 60
-            Me.Profile.cEnvironments.Item(1).cAutoSleep.cTimeout = 60
-            Me.Profile.cEnvironments.Item(0).cAutoSleep.cEnabled = True
-            Me.Profile.cEnvironments.Item(1).cAutoSleep.cEnabled = True
-            Me.Profile.cEnvironments.Item(0).cAutoMonitorOff.cEnabled = True
-            Me.Profile.cEnvironments.Item(1).cAutoMonitorOff.cEnabled = True
+            Me.Profile = MireTecProfiles.ProfileManager.GetProfileWithDefaultValues(Me.Profile.Key)
+            Me.Profile.MonitorPowedownTimeout = 10 * 60
+            Me.Profile.MonitorPowedownTimeoutAcOffline = 10 * 60
+            Me.Profile.SystemPowerdownTimeout = 60 * 60
+            Me.Profile.SystemPowerdownTimeoutAcOffline = 60 * 60
+            Me.Profile.SystemPowerdown = True
+            Me.Profile.MonitorPowerdown = True
 
             numMonitorTimeout.Value = 10
             numMonitorTimeoutAcOffline.Value = 10

@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 
-Namespace Startup
+Namespace My
     
     Partial Friend Class MyApplication
         Inherits Global.Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
@@ -18,6 +18,7 @@ Namespace Startup
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.My.Forms.frmMain
         End Sub
     End Class
 End Namespace

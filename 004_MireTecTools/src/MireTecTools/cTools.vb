@@ -322,6 +322,25 @@ Public Class cTools
     ''' <summary>
     ''' 1 with a battery, 0 without, -1 when unknown or on failure.
     ''' </summary>
+    ''' <summary>
+    ''' Whether the program runs with administrator rights.
+    ''' </summary>
+    Public Function RestartedAsAdmin() As Boolean
+        Try
+            Return New System.Security.Principal.WindowsPrincipal(System.Security.Principal.WindowsIdentity.GetCurrent()).IsInRole(System.Security.Principal.WindowsBuiltInRole.Administrator)
+        Catch ex As Exception
+            lastException = ex
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The version of the running program.
+    ''' </summary>
+    Public Function GetVersionfromInstalled() As String
+        Return Reflection.Assembly.GetEntryAssembly().GetName().Version.ToString()
+    End Function
+
     Public Function IsBatteryPresent() As Integer
         Try
             Dim l_Status As New SystemPowerStatus

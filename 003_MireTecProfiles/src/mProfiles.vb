@@ -1,0 +1,47 @@
+''' <summary>
+''' The program's profile manager and what DorlaVan reads of it: the profile names, the plan the week
+''' grid gives for now, whether saving runs, and the callbacks for tracked applications.
+''' </summary>
+Public Module mProfiles
+
+    Public Delegate Sub ApplicationEvent(ByVal Name As String)
+
+    ''' <summary>
+    ''' False while saving is paused: the current plan is then the default profile's.
+    ''' </summary>
+    Public SaveEnabled As Boolean = True
+    Public OnApplicationStarted As ApplicationEvent = Nothing
+    Public OnApplicationStopped As ApplicationEvent = Nothing
+
+    Private s_ProfileManager As cProfileManager = Nothing
+
+    ''' <summary>
+    ''' Made and loaded from pm.xml on first use.
+    ''' </summary>
+    Public Function ProfileManager() As cProfileManager
+        If s_ProfileManager Is Nothing Then
+            s_ProfileManager = New cProfileManager()
+            s_ProfileManager.Load()
+        End If
+        Return s_ProfileManager
+    End Function
+
+    ''' <summary>
+    ''' 1 to 3: the list position of the profile the week grid gives for this hour (Monday is day 1).
+    ''' </summary>
+    Public Function GetCurrentPowerPlan() As Integer
+        If Not SaveEnabled Then Return 1
+        Dim l_Profile As cProfile = ProfileManager.GetProfile(Weekday(Now, FirstDayOfWeek.Monday), Now.Hour)
+        Return ProfileManager.Profiles.IndexOf(l_Profile) + 1
+    End Function
+
+    ''' <summary>
+    ''' Name gets the name of profile Index (1 based) of the profile list; Description is not used.
+    ''' </summary>
+    Public Sub GetPowerPlanString(ByVal Index As Integer, ByRef Name As String, ByVal Description As String)
+        If Index >= 1 AndAlso Index <= ProfileManager.Profiles.Count Then
+            Name = CType(ProfileManager.Profiles(Index - 1), cProfile).Name
+        End If
+    End Sub
+
+End Module
