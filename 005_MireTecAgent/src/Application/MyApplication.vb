@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 
-Namespace Application
+Namespace My
     
     Partial Friend Class MyApplication
         Inherits Global.Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
@@ -20,16 +20,17 @@ Namespace Application
             Me.ShutDownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
         End Sub
 
-        Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As Global.Microsoft.VisualBasic.ApplicationServices.StartupEventArgs)
-
+        Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As Global.Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
+            Global.Globals._isShuttingDown = False
         End Sub
 
-        Private Sub MyApplication_Shutdown(ByVal sender As Object, ByVal e As Global.System.EventArgs)
-
+        Private Sub MyApplication_Shutdown(ByVal sender As Object, ByVal e As Global.System.EventArgs) Handles Me.Shutdown
+            Global.Globals._isShuttingDown = True
         End Sub
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.My.Forms.frmMain
         End Sub
     End Class
 End Namespace
