@@ -265,17 +265,56 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property TextLineAlignment As StringAlignment
     End Class
 
+    ''' <summary>
+    ''' A button of a TextBoxX, shown while Visible.
+    ''' </summary>
     Public Class TextBoxButton
-        Public Property Visible As Boolean
-        Public Property Text As String
+        Friend ReadOnly Button As New Button With {.Visible = False}
+        Private m_Visible As Boolean
         Public Property Shortcut As eShortcut
+
+        Public Property Visible As Boolean
+            Get
+                Return m_Visible
+            End Get
+            Set(ByVal value As Boolean)
+                m_Visible = value
+                Button.Visible = value
+            End Set
+        End Property
+
+        Public Property Text As String
+            Get
+                Return Button.Text
+            End Get
+            Set(ByVal value As String)
+                Button.Text = value
+            End Set
+        End Property
     End Class
 
     Public Class TextBoxX : Inherits TextBox
+        Public Event ButtonCustomClick As EventHandler
         Public ReadOnly Property Border As New ElementStyle
         Public ReadOnly Property ButtonClear As New TextBoxButton
         Public ReadOnly Property ButtonCustom As New TextBoxButton
         Public ReadOnly Property ButtonCustom2 As New TextBoxButton
+
+        Public Sub New()
+            ButtonCustom.Button.TabStop = False
+            AddHandler ButtonCustom.Button.Click, Sub(sender, e) RaiseEvent ButtonCustomClick(Me, e)
+        End Sub
+
+        ''' <summary>
+        ''' The custom button sits just below the box, on the same parent.
+        ''' </summary>
+        Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
+            MyBase.OnParentChanged(e)
+            If Parent Is Nothing Then Exit Sub
+            Parent.Controls.Add(ButtonCustom.Button)
+            ButtonCustom.Button.Dock = DockStyle.None
+            ButtonCustom.Button.SetBounds(Left, Bottom + 2, Width, 22)
+        End Sub
     End Class
 
     Public Class ComboBoxEx : Inherits ComboBox

@@ -44,6 +44,10 @@ Public Class cSettings
     Public EnablePlugin As Boolean
     Public EnableSaving As Boolean
     Public MireTecUserName As String
+    ''' <summary>
+    ''' Where the activation dialog asks whether a code is valid.
+    ''' </summary>
+    Public LicenceServer As String
 
     Private mSavedSettingsPath As String
 
@@ -63,6 +67,7 @@ Public Class cSettings
         EnablePlugin = True
         EnableSaving = True
         MireTecUserName = ""
+        LicenceServer = "http://localhost:8765/activate"
     End Sub
 
     ''' <summary>
