@@ -79,6 +79,22 @@ Public Class DorlaVanTests
     End Sub
 
     <Fact>
+    Public Sub AboutAndServiceStatus_CloseWithTheirButtons()
+        Dim l_Main = OpenMain()
+        l_Main.mnuAbout.PerformClick()
+        Dim l_About As DorlaVan.frmAbout = DorlaVan.Forms.frmAbout
+        Assert.True(l_About.Visible)
+        l_About.btnClose.PerformClick()
+        Assert.Equal(DialogResult.OK, l_About.DialogResult)
+        Using l_Status As New DorlaVan.frmServiceStatus
+            l_Status.Show()
+            l_Status.btnCancel.PerformClick()
+            Assert.Equal(DialogResult.Cancel, l_Status.DialogResult)
+        End Using
+        l_Main.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub Profiles_CurrentPlanFollowsTheWeekGrid()
         Dim l_Manager = MireTecProfiles.ProfileManager()
         Dim l_Day As Integer = Weekday(Now, FirstDayOfWeek.Monday)
@@ -126,19 +142,28 @@ Public Class DorlaVanTests
     End Sub
 
     <Fact>
-    Public Sub Applications_RemovingOneSavesTheList()
+    Public Sub Applications_RemovingOneSavesTheListAndStartsAreReported()
         Dim l_Sensor As New MitaRio.cApplicationSensor(SharedState.Logger)
         l_Sensor.AddApplication(New MitaRio.cApplication(True, "/opt/a.exe", "a", True, ""))
-        l_Sensor.AddApplication(New MitaRio.cApplication(True, "/opt/b.exe", "b", True, ""))
+        l_Sensor.AddApplication(New MitaRio.cApplication(True, "/bin/sleep", "sleep", True, ""))
         l_Sensor.SaveApplications()
         Dim l_Main = OpenMain()
         Assert.Equal(2, l_Main.dgvApplications.Rows.Count)
         l_Main.dgvApplications.CurrentCell = l_Main.dgvApplications.Rows(0).Cells(1)
         Assert.True(l_Main.btnRemoveApplication.Enabled)
         l_Main.btnRemoveApplication.PerformClick()
+
+        ' with tracking on, the refresh timer reports a tracked application that starts
+        ProgramState.Invoke(l_Main, "tmrRefresh_Tick", Nothing, EventArgs.Empty)
+        Using l_Process As Process = Process.Start("sleep", "3")
+            ProgramState.Invoke(l_Main, "tmrRefresh_Tick", Nothing, EventArgs.Empty)
+        End Using
+        Using l_Log As New StreamReader(New FileStream(ProgramState.Folder & "dorlavan.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Assert.Contains("[Applications] Started: /bin/sleep", l_Log.ReadToEnd())
+        End Using
         l_Sensor.LoadApplications()
-        Assert.Equal({"/opt/b.exe"}, l_Sensor.Applications.Cast(Of MitaRio.cApplication).Select(Function(a) a.Name))
-        Assert.Equal("/opt/b.exe", l_Main.dgvApplications.Rows(0).Cells(1).Value)
+        Assert.Equal({"/bin/sleep"}, l_Sensor.Applications.Cast(Of MitaRio.cApplication).Select(Function(a) a.Name))
+        Assert.Equal("/bin/sleep", l_Main.dgvApplications.Rows(0).Cells(1).Value)
         l_Sensor.RemoveApplication(0)
         l_Sensor.SaveApplications()
         l_Main.Dispose()
