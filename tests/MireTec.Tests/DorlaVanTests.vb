@@ -145,7 +145,9 @@ Public Class DorlaVanTests
     Public Sub Applications_RemovingOneSavesTheListAndStartsAreReported()
         Dim l_Sensor As New MitaRio.cApplicationSensor(SharedState.Logger)
         l_Sensor.AddApplication(New MitaRio.cApplication(True, "/opt/a.exe", "a", True, ""))
-        l_Sensor.AddApplication(New MitaRio.cApplication(True, "/bin/sleep", "sleep", True, ""))
+        Dim l_Program As String = ProgramState.Folder & "mtsleep"
+        File.Copy("/bin/sleep", l_Program, True)
+        l_Sensor.AddApplication(New MitaRio.cApplication(True, l_Program, "mtsleep", True, ""))
         l_Sensor.SaveApplications()
         Dim l_Main = OpenMain()
         Assert.Equal(2, l_Main.dgvApplications.Rows.Count)
@@ -155,15 +157,18 @@ Public Class DorlaVanTests
 
         ' with tracking on, the refresh timer reports a tracked application that starts
         ProgramState.Invoke(l_Main, "tmrRefresh_Tick", Nothing, EventArgs.Empty)
-        Using l_Process As Process = Process.Start("sleep", "3")
+        Using l_Process As Process = Process.Start(l_Program, "3")
+            While Process.GetProcessesByName("mtsleep").Length = 0
+                Threading.Thread.Sleep(50)
+            End While
             ProgramState.Invoke(l_Main, "tmrRefresh_Tick", Nothing, EventArgs.Empty)
         End Using
         Using l_Log As New StreamReader(New FileStream(ProgramState.Folder & "dorlavan.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            Assert.Contains("[Applications] Started: /bin/sleep", l_Log.ReadToEnd())
+            Assert.Contains("[Applications] Started: " & l_Program, l_Log.ReadToEnd())
         End Using
         l_Sensor.LoadApplications()
-        Assert.Equal({"/bin/sleep"}, l_Sensor.Applications.Cast(Of MitaRio.cApplication).Select(Function(a) a.Name))
-        Assert.Equal("/bin/sleep", l_Main.dgvApplications.Rows(0).Cells(1).Value)
+        Assert.Equal({l_Program}, l_Sensor.Applications.Cast(Of MitaRio.cApplication).Select(Function(a) a.Name))
+        Assert.Equal(l_Program, l_Main.dgvApplications.Rows(0).Cells(1).Value)
         l_Sensor.RemoveApplication(0)
         l_Sensor.SaveApplications()
         l_Main.Dispose()
