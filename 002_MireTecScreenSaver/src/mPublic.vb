@@ -97,6 +97,8 @@ Module mPublic
                 ' Val gives 0 for a missing or non-numeric value; the number is read as ticks, so
                 ' 0 means the year 1 and counts as inactive.
                 UserActiveTimeStamp = Val(MytKey.GetValue("UserActiveTimeStamp"))
+                ' Closed at once, so the next tick reads the values the agent has written since.
+                MytKey.Close()
 
                 If UserActive Then
 

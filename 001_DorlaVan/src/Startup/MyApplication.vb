@@ -35,6 +35,7 @@ Namespace My
         ''' instead of starting another process.
         ''' </summary>
         Private Sub MyApplication_StartupNextInstance(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupNextInstanceEventArgs) Handles Me.StartupNextInstance
+            SharedState.Logger.Write("[Startup] Second start: the window comes back", RenvoVan.cLogger.eLogType.Info)
             e.BringToForeground = True
             MainForm.Show()
             MainForm.WindowState = FormWindowState.Normal
