@@ -24,14 +24,6 @@ Public Class frmStartupWizard
     ''' </summary>
     Private m_Saved() As Boolean
 
-    Private Function WeekdayChecks() As CheckBox()
-        Return {chk101, chk102, chk103, chk104}
-    End Function
-
-    Private Function WeekendChecks() As CheckBox()
-        Return {chk201, chk202, chk203, chk204}
-    End Function
-
     ''' <summary>
     ''' Shows the choices kept in the settings: often, or else rarely, per time of day.
     ''' </summary>
@@ -39,13 +31,13 @@ Public Class frmStartupWizard
         With SharedState.Settings
             m_Saved = {.WeekdayOften1, .WeekdayOften2, .WeekdayOften3, .WeekdayOften4, .WeekendOften1, .WeekendOften2, .WeekendOften3, .WeekendOften4, .UseMireTecScreenSaver}
         End With
-        Dim l_Saved() As Boolean = CType(m_Saved.Clone(), Boolean())
+        Dim l_Often() As CheckBox = {chk101, chk102, chk103, chk104, chk201, chk202, chk203, chk204}
         Dim l_Rarely() As CheckBox = {chk111, chk112, chk113, chk114, chk211, chk212, chk213, chk214}
         For i As Integer = 0 To 7
-            WeekdayChecks.Concat(WeekendChecks)(i).Checked = l_Saved(i)
-            l_Rarely(i).Checked = Not l_Saved(i)
+            l_Often(i).Checked = m_Saved(i)
+            l_Rarely(i).Checked = Not m_Saved(i)
         Next
-        chkUseMireTecScreenSaver.Checked = l_Saved(8)
+        chkUseMireTecScreenSaver.Checked = m_Saved(8)
     End Sub
 
     ''' <summary>
