@@ -6,10 +6,24 @@ Public Module mProfiles
 
     Public Delegate Sub ApplicationEvent(ByVal Name As String)
 
+    Private Const REGISTRY_KEY As String = "SOFTWARE\MireTec\"
+
     ''' <summary>
-    ''' False while saving is paused: the current plan is then the default profile's.
+    ''' False while saving is paused: the current plan is then the default profile's. Kept under
+    ''' HKLM\SOFTWARE\MireTec, so the agent follows what DorlaVan sets.
     ''' </summary>
-    Public SaveEnabled As Boolean = True
+    Public Property SaveEnabled() As Boolean
+        Get
+            Using l_Key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(REGISTRY_KEY)
+                Return CBool(l_Key.GetValue("SaveEnabled", True))
+            End Using
+        End Get
+        Set(ByVal Value As Boolean)
+            Using l_Key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(REGISTRY_KEY)
+                l_Key.SetValue("SaveEnabled", Value)
+            End Using
+        End Set
+    End Property
     Public OnApplicationStarted As ApplicationEvent = Nothing
     Public OnApplicationStopped As ApplicationEvent = Nothing
 
@@ -27,12 +41,19 @@ Public Module mProfiles
     End Function
 
     ''' <summary>
-    ''' 1 to 3: the list position of the profile the week grid gives for this hour (Monday is day 1).
+    ''' The profile the week grid gives for this hour (Monday is day 1), or the default profile while
+    ''' saving is paused.
+    ''' </summary>
+    Public Function GetCurrentProfile() As cProfile
+        If Not SaveEnabled Then Return ProfileManager.GetProfile("default")
+        Return ProfileManager.GetProfile(Weekday(Now, FirstDayOfWeek.Monday), Now.Hour)
+    End Function
+
+    ''' <summary>
+    ''' 1 to 3: the list position of the current profile.
     ''' </summary>
     Public Function GetCurrentPowerPlan() As Integer
-        If Not SaveEnabled Then Return 1
-        Dim l_Profile As cProfile = ProfileManager.GetProfile(Weekday(Now, FirstDayOfWeek.Monday), Now.Hour)
-        Return ProfileManager.Profiles.IndexOf(l_Profile) + 1
+        Return ProfileManager.Profiles.IndexOf(GetCurrentProfile()) + 1
     End Function
 
     ''' <summary>

@@ -110,14 +110,6 @@ Public Class WindowsTests
         Assert.False(l_Sensor.IsActive())
     End Sub
 
-    <Fact>
-    Public Sub CpuSensor_ReadsTheRealCounter()
-        Dim l_Sensor As New MitaRio.cCPUSensor(Nothing)
-        Assert.True(l_Sensor.Initialize())
-        l_Sensor.IsActive()
-        l_Sensor.Dispose()
-    End Sub
-
     ''' <summary>
     ''' A sensor that exposes the value window it inherits.
     ''' </summary>

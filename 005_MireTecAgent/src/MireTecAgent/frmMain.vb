@@ -146,7 +146,7 @@ Public Class frmMain
         End If
         m_Stats.UpdateState(MireTecStats.cStats.STATE_PASSIVE)
 
-        Dim l_Profile As MireTecProfiles.cProfile = MireTecProfiles.ProfileManager.GetProfile(Weekday(Now, FirstDayOfWeek.Monday), Now.Hour)
+        Dim l_Profile As MireTecProfiles.cProfile = MireTecProfiles.GetCurrentProfile()
         If l_Profile.ShutdownMode = MireTecProfiles.cProfile.ProfileShutdownMode.Run Then Exit Sub
         Dim l_Idle As Double = (Now - lastUpdate).TotalSeconds
         Dim l_OnBattery As Boolean = _tools.GetAcLineStatus() = 0
@@ -224,15 +224,6 @@ Public Class frmMain
         CreateObserverThread()
         CheckTrial()
         tmrCheckTrial.Start()
-    End Sub
-
-    ''' <summary>
-    ''' The agent runs unseen: its window is never shown.
-    ''' </summary>
-    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
-        If Not IsHandleCreated Then CreateHandle()
-        MyBase.SetVisibleCore(False)
-        If value AndAlso Not _isAgentStarted Then OnLoad(EventArgs.Empty)
     End Sub
 
 

@@ -12,7 +12,7 @@ Public Class cApplication
   Private s_strAppName As String
   Private s_strProcName As String
   Private s_bCheckActivity As Boolean
-  Private s_lState As Long
+  Friend s_lState As Long
   Private s_strKill As String
 #End Region
 

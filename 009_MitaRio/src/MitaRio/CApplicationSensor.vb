@@ -39,16 +39,22 @@ Partial Public Class cApplicationSensor : Inherits cSensor
 #End Region
 
   ''' <summary>
-  ''' A missing file is an empty list.
+  ''' A missing file is an empty list. A process already in the list keeps the processor time seen
+  ''' for it, so reloading each round does not lose what IsActive compares against.
   ''' </summary>
   Public Function LoadApplications() As Boolean
+    Dim l_Old As New ArrayList(Applications)
     Applications.Clear()
     Try
       If Not System.IO.File.Exists(s_strAppFile) Then Return True
       Dim l_Xml As New System.Xml.XmlDocument
       l_Xml.Load(s_strAppFile)
       For Each l_Node As System.Xml.XmlElement In l_Xml.SelectNodes("/Applications/Application")
-        Applications.Add(New cApplication(l_Node.GetAttribute("Use") = "True", l_Node.GetAttribute("Name"), l_Node.GetAttribute("ProcessName"), l_Node.GetAttribute("CheckActivity") = "True", l_Node.GetAttribute("Kill")))
+        Dim l_App As New cApplication(l_Node.GetAttribute("Use") = "True", l_Node.GetAttribute("Name"), l_Node.GetAttribute("ProcessName"), l_Node.GetAttribute("CheckActivity") = "True", l_Node.GetAttribute("Kill"))
+        For Each a As cApplication In l_Old
+          If a.ProcessName = l_App.ProcessName Then l_App.s_lState = a.s_lState
+        Next
+        Applications.Add(l_App)
       Next
       Return True
     Catch ex As Exception

@@ -26,11 +26,12 @@ Partial Public Class cScreenSaverSensor : Inherits cSensor
   End Function
 
   ''' <summary>
-  ''' Active while a screen saver runs.
+  ''' A running screen saver is a sign that the user is away, never of activity: the sensor keeps
+  ''' whether one runs and is never active.
   ''' </summary>
   Public Overrides Function IsActive() As Boolean
     s_bScreenSaverOnDelay = IsScreensaverRunning()
-    Return s_bScreenSaverOnDelay
+    Return False
   End Function
 
   Public Overrides Sub Dispose()
