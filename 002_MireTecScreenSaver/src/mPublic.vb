@@ -19,7 +19,7 @@ Module mPublic
 
             ' Only the first two lower-case characters count, so "/S" and "/s 1234" both become
             ' "/s".
-            strMode = args(0).ToLower.Trim.Substring(0, 2)
+            strMode = Left(args(0).ToLower.Trim, 2)
             If strMode = "" Then strMode = "/c"
 
             If strMode = "/c" Then

@@ -483,8 +483,8 @@ Public Class cProfileManager
             xPathDoc = Nothing
         Catch ex As System.Exception
             pm_Logger.Write("MireTecProfiles", "cProfileManager", "Load", 20, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
-            ' Built-in profiles are appended after any already read. Grid cells read before the
-            ' failure keep their loaded keys.
+            ' Built-in profiles not already read are appended after them. Grid cells read before
+            ' the failure keep their loaded keys.
             CreateDefaultProfiles()
         End Try
     End Sub
@@ -493,45 +493,46 @@ Public Class cProfileManager
         Try
             ' FileMode.Create truncates an existing pm.xml. FileShare.None blocks other readers
             ' until the stream is closed.
-            Dim _fs As New System.IO.FileStream(pm_SettingsFile, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-            Dim _xtw As New System.Xml.XmlTextWriter(_fs, System.Text.Encoding.Unicode)
+            Using _fs As New System.IO.FileStream(pm_SettingsFile, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+                Dim _xtw As New System.Xml.XmlTextWriter(_fs, System.Text.Encoding.Unicode)
 
-            _xtw.Formatting = Xml.Formatting.Indented
-            _xtw.WriteStartDocument()
-            _xtw.WriteStartElement("ProfileManager")
+                _xtw.Formatting = Xml.Formatting.Indented
+                _xtw.WriteStartDocument()
+                _xtw.WriteStartElement("ProfileManager")
 
-            'Save profiles
-            For Each _p As cProfile In Profiles
-                ' The default profile is rebuilt by ResetProfiles, so it is neither listed in
-                ' pm.xml nor given its own file.
-                If _p.Key <> "default" Then
-                    _xtw.WriteStartElement("Profile")
-                    _xtw.WriteAttributeString("Name", "", _p.Name)
-                    _xtw.WriteAttributeString("Key", "", _p.Key)
-                    _xtw.WriteEndElement()
+                'Save profiles
+                For Each _p As cProfile In Profiles
+                    ' The default profile is rebuilt by ResetProfiles, so it is neither listed in
+                    ' pm.xml nor given its own file.
+                    If _p.Key <> "default" Then
+                        _xtw.WriteStartElement("Profile")
+                        _xtw.WriteAttributeString("Name", "", _p.Name)
+                        _xtw.WriteAttributeString("Key", "", _p.Key)
+                        _xtw.WriteEndElement()
 
-                    SaveProfile(_p)
-                End If
-            Next
-
-            'Save weekgrid
-            For i As Integer = 0 To 6
-                For j As Integer = 0 To 23
-                    _xtw.WriteStartElement("WeekGrid")
-                    _xtw.WriteAttributeString("Day", "", (i + 1).ToString)
-                    _xtw.WriteAttributeString("Hour", "", j.ToString)
-                    _xtw.WriteAttributeString("Key", "", pm_WeekGrid(i, j))
-                    _xtw.WriteEndElement()
+                        SaveProfile(_p)
+                    End If
                 Next
-            Next
 
-            _xtw.WriteEndElement()
-            _xtw.WriteEndDocument()
+                'Save weekgrid
+                For i As Integer = 0 To 6
+                    For j As Integer = 0 To 23
+                        _xtw.WriteStartElement("WeekGrid")
+                        _xtw.WriteAttributeString("Day", "", (i + 1).ToString)
+                        _xtw.WriteAttributeString("Hour", "", j.ToString)
+                        _xtw.WriteAttributeString("Key", "", pm_WeekGrid(i, j))
+                        _xtw.WriteEndElement()
+                    Next
+                Next
 
-            _xtw.Flush()
-            _xtw.Close()
-            _fs.Close()
-            _fs.Dispose()
+                _xtw.WriteEndElement()
+                _xtw.WriteEndDocument()
+
+                _xtw.Flush()
+                _xtw.Close()
+                _fs.Close()
+                _fs.Dispose()
+            End Using
         Catch ex As System.Exception
             pm_Logger.Write("MireTecProfiles", "cProfileManager", "Save", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
         End Try
@@ -539,10 +540,10 @@ Public Class cProfileManager
 
     Private Sub CreateDefaultProfiles()
         Dim _easysaver As cProfile = New cProfile("Normal Saving", "easysaver", System.Drawing.Color.LightGreen.ToArgb, True, 600, True, 1800, cProfile.ProfileShutdownMode.Hibernate, True, 300, 900)
-        AddProfile(_easysaver)
+        If GetProfile(_easysaver.Key) Is pm_DefaultProfile Then AddProfile(_easysaver)
 
         Dim _maxsaver As cProfile = New cProfile("Intensive Saving", "maxsaver", System.Drawing.Color.Green.ToArgb, True, 420, True, 900, cProfile.ProfileShutdownMode.Hibernate, True, 180, 420)
-        AddProfile(_maxsaver)
+        If GetProfile(_maxsaver.Key) Is pm_DefaultProfile Then AddProfile(_maxsaver)
     End Sub
 
     Private Function LoadProfile(ByVal Key As String) As cProfile
@@ -560,17 +561,18 @@ Public Class cProfileManager
         End Try
 
         Try
-            Dim FS As New System.IO.FileStream(_F, IO.FileMode.Open, IO.FileAccess.Read)
+            Using FS As New System.IO.FileStream(_F, IO.FileMode.Open, IO.FileAccess.Read)
 
-            'XmlSerializer serializer
-            Dim s As New XmlSerializer(GetType(cProfile))
-            Dim readerSettings As New System.Xml.XmlReaderSettings()
-            readerSettings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
-            readerSettings.XmlResolver = Nothing
-            Dim _p As cProfile = CType(s.Deserialize(System.Xml.XmlReader.Create(FS, readerSettings)), cProfile)
-            FS.Close()
-            FS.Dispose()
-            Return _p
+                'XmlSerializer serializer
+                Dim s As New XmlSerializer(GetType(cProfile))
+                Dim readerSettings As New System.Xml.XmlReaderSettings()
+                readerSettings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
+                readerSettings.XmlResolver = Nothing
+                Dim _p As cProfile = CType(s.Deserialize(System.Xml.XmlReader.Create(FS, readerSettings)), cProfile)
+                FS.Close()
+                FS.Dispose()
+                Return _p
+            End Using
         Catch ex As System.Exception
             pm_Logger.Write("MireTecProfiles", "cProfileManager", "LoadProfile", 20, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
             Return pm_DefaultProfile
@@ -581,13 +583,14 @@ Public Class cProfileManager
         Try
             ' Each profile gets its own file, whose root element is Profile as set by XmlRoot on
             ' cProfile.
-            Dim FS As New System.IO.FileStream(pm_SettingsFolder & p.Key & ".xml", IO.FileMode.Create, IO.FileAccess.Write)
-            Dim s As New XmlSerializer(GetType(cProfile))
+            Using FS As New System.IO.FileStream(pm_SettingsFolder & p.Key & ".xml", IO.FileMode.Create, IO.FileAccess.Write)
+                Dim s As New XmlSerializer(GetType(cProfile))
 
-            s.Serialize(FS, p)
+                s.Serialize(FS, p)
 
-            FS.Close()
-            FS.Dispose()
+                FS.Close()
+                FS.Dispose()
+            End Using
         Catch ex As System.Exception
             pm_Logger.Write("MireTecProfiles", "cProfileManager", "SaveProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
         End Try

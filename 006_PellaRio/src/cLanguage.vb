@@ -40,6 +40,8 @@ Public Class cLanguage
         Catch ex As Exception
             LastError = ex
             Return False
+        Finally
+            lstream.Close()
         End Try
 
         Return True
@@ -227,6 +229,8 @@ Public Class cLanguage
 
         Catch ex As Exception
             LastError = ex
+            readStream.Close()
+            writeStream.Close()
             Return False
         End Try
 

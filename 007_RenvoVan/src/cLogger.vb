@@ -31,7 +31,7 @@ Public Sub New(ByVal Path As String, ByVal LogType As eLogType)
 
     'Check file construction
     Dim Dir As String = System.IO.Path.GetDirectoryName(l_Path)
-    If Not System.IO.Directory.Exists(Dir) Then
+    If Dir <> "" AndAlso Not System.IO.Directory.Exists(Dir) Then
         System.IO.Directory.CreateDirectory(Dir)
     End If
 

@@ -81,7 +81,7 @@ namespace MireTecCleanUp
             if (Args.Length < 1)
                 return;
 
-            RArg = Args[0].ToUpper();
+            RArg = Args[0].ToUpperInvariant();
             // Upper-casing first makes the match case-insensitive: any casing of the literal is
             // accepted, and anything else exits without doing anything.
             if ((RArg ?? "") != ("UNINSTALLLLL" ?? ""))

@@ -233,6 +233,7 @@ Public Class MachineStateDayPeer
                 Reader.Close()
                 Return Result
             Else
+                Reader.Close()
                 Return Nothing
             End If
 

@@ -102,6 +102,7 @@ Public Class MachineStateLogPeer
 
                 Return CType(State, MachineStateLogRecord)
             Else
+                Reader.Close()
                 Return Nothing
             End If
 

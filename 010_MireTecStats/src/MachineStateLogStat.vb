@@ -72,7 +72,7 @@ Public Class MachineStateLogStat
 
                 ' Update statistic
                 Dim TSpan As TimeSpan = TmpTimeEnd.Subtract(TmpTimeStart)
-                ' E.g. 22:00 to 01:30 next day gives 7199 s, then 5400 s.
+                ' E.g. 22:00 to 01:30 next day gives 7200 s, then 5400 s.
                 Stats.UpdateDayForState(TmpTimeStart, state, CInt(TSpan.TotalSeconds))
 
             End While
@@ -103,9 +103,9 @@ Public Class MachineStateLogStat
                     Return Result
                 End If
 
-                ' A day part ends at 23:59:59 with no fraction; the next part starts at midnight.
-                Dim TmpDate As DateTime = DateTime.Parse(TimeStart.ToString("yyyy/MM/dd 23:59:59"))
-                Dim NextDayStart As DateTime = TmpDate.AddSeconds(1)
+                ' A day part ends at the next midnight, where the next part starts.
+                Dim TmpDate As DateTime = TimeStart.Date.AddDays(1)
+                Dim NextDayStart As DateTime = TmpDate
 
                 Result.Add(TimeStart)
                 Result.Add(TmpDate)

@@ -126,6 +126,7 @@ Public Class cStats
         Catch ex As Exception
             'spalte existiert bereits
         End Try
+        Command.Dispose()
     End Sub
 
     '==============================================================================

@@ -169,6 +169,7 @@ Public Class AgentTests : Implements IDisposable
             l_First.Invoke(New MethodInvoker(AddressOf l_First.Close))
             Dim l_Second As MireTecAgent.frmInfoBalloon = WaitForBalloon(l_First)
             Assert.NotNull(l_Second)
+            Assert.True(l_First.IsDisposed)
             Assert.Equal("MireTec trial period has expired", l_First.lbCaption.Text)
             Threading.Thread.Sleep(3000)
             Assert.Equal({"SendMessage 65535 274 61808 2", "SetSystemPowerState 0 0"}, PowerCalls())

@@ -45,9 +45,15 @@ Public Class DorlaVanTests
         l_Main.Close()
         Assert.False(l_Main.IsDisposed)
         l_Main.chkCloseToTray.Checked = False
+        Dim l_Run As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run\"
+        Using l_Key As RegistryKey = Registry.LocalMachine.CreateSubKey(l_Run)
+            l_Key.SetValue("DorlaVan", "d")
+        End Using
         l_Main.Close()
         Assert.True(l_Main.IsDisposed)
         Assert.True(File.Exists(ProgramState.Folder & "settings.xml"))
+        ' saved settings that do not run on startup take the Run value away
+        Assert.Null(Registry.LocalMachine.OpenSubKey(l_Run, True).GetValue("DorlaVan"))
     End Sub
 
     <Fact>

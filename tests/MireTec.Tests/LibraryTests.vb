@@ -22,6 +22,16 @@ Public Class LibraryTests
         Assert.Equal(2, l_Lines.Length)
         Assert.Contains("[ERROR]" & vbTab & "A" & vbTab & "C" & vbTab & "P" & vbTab & "7" & vbTab & "kept", l_Lines(0))
         Assert.Contains("[INFO]" & vbTab & "info", l_Lines(1))
+
+        ' a bare file name logs in the current folder
+        Dim l_Current As String = Environment.CurrentDirectory
+        Try
+            Environment.CurrentDirectory = TempFolder()
+            Call New RenvoVan.cLogger("bare.log", RenvoVan.cLogger.eLogType.All).Dispose()
+            Assert.True(File.Exists("bare.log"))
+        Finally
+            Environment.CurrentDirectory = l_Current
+        End Try
     End Sub
 
     <Fact>

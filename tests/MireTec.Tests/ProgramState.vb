@@ -46,6 +46,9 @@ Friend Module ProgramState
         SharedState.Language = New PellaRio.cLanguage()
         PellaRio.LoadLanguage("English")
         MireTecProfiles.SaveEnabled = True
+        ' a program has an entry assembly (the version DorlaVan logs); under Mono running the screen
+        ' saver with no arguments, which shows nothing, gives the test domain one
+        If Reflection.Assembly.GetEntryAssembly() Is Nothing Then AppDomain.CurrentDomain.ExecuteAssembly(GetType(MireTecScreenSaver.mPublic).Assembly.Location)
     End Sub
 
     ''' <summary>

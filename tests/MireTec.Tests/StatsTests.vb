@@ -60,9 +60,9 @@ Public Class StatsTests
         SyncLock s_Stats
             Dim l_Start As New DateTime(2001, 3, 4, 22, 0, 0)
             Call New MireTecStats.MachineStateLogStat().UpdateStatistics("passive", l_Start, l_Start.AddHours(3.5))
-            Assert.Equal(7199, s_Stats.GetStatsSumForDay(l_Start.Date).state_passive)
+            Assert.Equal(7200, s_Stats.GetStatsSumForDay(l_Start.Date).state_passive)
             Assert.Equal(5400, s_Stats.GetStatsSumForDay(l_Start.Date.AddDays(1)).state_passive)
-            Assert.Equal(12599, s_Stats.GetStatsSumForDateRange(l_Start.Date, l_Start.Date.AddDays(1)).state_passive)
+            Assert.Equal(12600, s_Stats.GetStatsSumForDateRange(l_Start.Date, l_Start.Date.AddDays(1)).state_passive)
         End SyncLock
     End Sub
 

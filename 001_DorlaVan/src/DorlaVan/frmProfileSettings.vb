@@ -93,7 +93,7 @@ Public Class frmProfileSettings
     Private Sub sysdefault(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
 
         If MessageBox.Show( _
-           Msgs.GetMsg("save_msg_title1"), _
+           Msgs.GetMsg("save_msg1"), _
            Msgs.GetMsg("save_msg_title1"), _
            MessageBoxButtons.OKCancel, _
            MessageBoxIcon.Warning _
