@@ -530,8 +530,6 @@ Public Class cProfileManager
 
                 _xtw.Flush()
                 _xtw.Close()
-                _fs.Close()
-                _fs.Dispose()
             End Using
         Catch ex As System.Exception
             pm_Logger.Write("MireTecProfiles", "cProfileManager", "Save", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
@@ -569,8 +567,6 @@ Public Class cProfileManager
                 readerSettings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
                 readerSettings.XmlResolver = Nothing
                 Dim _p As cProfile = CType(s.Deserialize(System.Xml.XmlReader.Create(FS, readerSettings)), cProfile)
-                FS.Close()
-                FS.Dispose()
                 Return _p
             End Using
         Catch ex As System.Exception
@@ -587,9 +583,6 @@ Public Class cProfileManager
                 Dim s As New XmlSerializer(GetType(cProfile))
 
                 s.Serialize(FS, p)
-
-                FS.Close()
-                FS.Dispose()
             End Using
         Catch ex As System.Exception
             pm_Logger.Write("MireTecProfiles", "cProfileManager", "SaveProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
