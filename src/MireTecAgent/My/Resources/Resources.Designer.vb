@@ -1,5 +1,5 @@
 Option Strict On
-Namespace Properties
+Namespace My.Resources
 ''' <summary>
 ''' HideModuleName lets callers use these members without the module name, and DebuggerNonUserCode
 ''' keeps the debugger from stepping into them.
@@ -7,7 +7,7 @@ Namespace Properties
 <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0"), _
  System.Diagnostics.DebuggerNonUserCodeAttribute(), _
  Microsoft.VisualBasic.HideModuleNameAttribute()> _
-Friend Module Resources2
+Friend Module Resources
 
     Private resourceMan As System.Resources.ResourceManager
 

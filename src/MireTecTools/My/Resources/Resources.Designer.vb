@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 
-Namespace ProjectResources
+Namespace My.Resources
     
     '''<summary>
     '''  A strongly-typed resource class, for looking up localized strings, etc.
@@ -9,7 +9,7 @@ Namespace ProjectResources
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0"),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
-    Friend Module StringResources
+    Friend Module Resources
         
         Private resourceMan As Global.System.Resources.ResourceManager
         

@@ -2,13 +2,13 @@ Option Strict On
 Option Explicit On
 
 
-Namespace MyResources
+Namespace My.Resources
 
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0"),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
      Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
-    Friend Module MyResourceAccess
+    Friend Module Resources
 
         Private resourceMan As Global.System.Resources.ResourceManager
 
