@@ -271,7 +271,7 @@ Public Class cProfileManager
     Public Sub New()
         'Create Log Instance
         Dim pm_LogFile As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\MireTec\profilemanager.log"
-        pm_Logger = New RenvoVan.cLogger(pm_LogFile, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+        pm_Logger = New RenvoVan.cLogger(pm_LogFile, RenvoVan.cLogger.eLogType.All)
 
         pm_SettingsFolder = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\MireTec\"
         If System.IO.Directory.Exists(pm_SettingsFolder) = False Then
@@ -280,7 +280,7 @@ Public Class cProfileManager
                 ' logged too.
                 System.IO.Directory.CreateDirectory(pm_SettingsFolder)
             Catch ex As System.Exception
-                pm_Logger.Write("MireTecProfiles", "cProfileManager", "New", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+                pm_Logger.Write("MireTecProfiles", "cProfileManager", "New", 10, ex.Message, RenvoVan.cLogger.eLogType.All)
             End Try
         End If
         pm_SettingsFile = pm_SettingsFolder & "pm.xml"
@@ -358,7 +358,7 @@ Public Class cProfileManager
         Try
             Return GetProfile(pm_WeekGrid(Day - 1, Hour))
         Catch ex As System.Exception
-            pm_Logger.Write("MireTecProfiles", "cProfileManager", "GetProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+            pm_Logger.Write("MireTecProfiles", "cProfileManager", "GetProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.All)
             Return pm_DefaultProfile
         End Try
     End Function
@@ -371,7 +371,7 @@ Public Class cProfileManager
         Try
             pm_WeekGrid(Day - 1, Hour) = Key
         Catch ex As System.Exception
-            pm_Logger.Write("MireTecProfiles", "cProfileManager", "SetProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+            pm_Logger.Write("MireTecProfiles", "cProfileManager", "SetProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.All)
         End Try
     End Sub
 
@@ -423,7 +423,7 @@ Public Class cProfileManager
                     Exit Sub
                 End If
             Catch ex As System.Exception
-                pm_Logger.Write("MireTecProfiles", "cProfileManager", "Load", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+                pm_Logger.Write("MireTecProfiles", "cProfileManager", "Load", 10, ex.Message, RenvoVan.cLogger.eLogType.All)
             End Try
         End If
 
@@ -482,7 +482,7 @@ Public Class cProfileManager
             nav = Nothing
             xPathDoc = Nothing
         Catch ex As System.Exception
-            pm_Logger.Write("MireTecProfiles", "cProfileManager", "Load", 20, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+            pm_Logger.Write("MireTecProfiles", "cProfileManager", "Load", 20, ex.Message, RenvoVan.cLogger.eLogType.All)
             ' Built-in profiles not already read are appended after them. Grid cells read before
             ' the failure keep their loaded keys.
             CreateDefaultProfiles()
@@ -532,7 +532,7 @@ Public Class cProfileManager
                 _xtw.Close()
             End Using
         Catch ex As System.Exception
-            pm_Logger.Write("MireTecProfiles", "cProfileManager", "Save", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+            pm_Logger.Write("MireTecProfiles", "cProfileManager", "Save", 10, ex.Message, RenvoVan.cLogger.eLogType.All)
         End Try
     End Sub
 
@@ -554,7 +554,7 @@ Public Class cProfileManager
             Dim SF As New System.IO.FileInfo(_F)
             If SF.Length < 1 Then Return pm_DefaultProfile
         Catch ex As System.Exception
-            pm_Logger.Write("MireTecProfiles", "cProfileManager", "LoadProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+            pm_Logger.Write("MireTecProfiles", "cProfileManager", "LoadProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.All)
             Return pm_DefaultProfile
         End Try
 
@@ -570,7 +570,7 @@ Public Class cProfileManager
                 Return _p
             End Using
         Catch ex As System.Exception
-            pm_Logger.Write("MireTecProfiles", "cProfileManager", "LoadProfile", 20, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+            pm_Logger.Write("MireTecProfiles", "cProfileManager", "LoadProfile", 20, ex.Message, RenvoVan.cLogger.eLogType.All)
             Return pm_DefaultProfile
         End Try
     End Function
@@ -585,7 +585,7 @@ Public Class cProfileManager
                 s.Serialize(FS, p)
             End Using
         Catch ex As System.Exception
-            pm_Logger.Write("MireTecProfiles", "cProfileManager", "SaveProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.ErrorsAndInfos)
+            pm_Logger.Write("MireTecProfiles", "cProfileManager", "SaveProfile", 10, ex.Message, RenvoVan.cLogger.eLogType.All)
         End Try
     End Sub
 #End Region

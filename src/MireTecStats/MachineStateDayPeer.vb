@@ -76,7 +76,7 @@ Public Class MachineStateDayPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateDayPeer", "FromReader", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 
@@ -107,7 +107,7 @@ Public Class MachineStateDayPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateDayPeer", "Insert", 10, ex.Message, _
-                         RenvoVan.cLogger.eLogType.MessageException)
+                         RenvoVan.cLogger.eLogType.Err)
         End Try
 
     End Sub
@@ -135,7 +135,7 @@ Public Class MachineStateDayPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateDayPeer", "Update", 10, ex.Message, _
-                         RenvoVan.cLogger.eLogType.MessageException)
+                         RenvoVan.cLogger.eLogType.Err)
         End Try
 
     End Sub
@@ -174,7 +174,7 @@ Public Class MachineStateDayPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateDayPeer", "UpdateDayForState", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
         End Try
 
     End Sub
@@ -207,7 +207,7 @@ Public Class MachineStateDayPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateDayPeer", "GetFullSum", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 
@@ -240,7 +240,7 @@ Public Class MachineStateDayPeer
         Catch ex As Exception
             ' Errors are logged under the name GetByDay.
             Logger.Write("MireTecStats", "MachineStateDayPeer", "GetByDay", 10, ex.Message, _
-                         RenvoVan.cLogger.eLogType.MessageException)
+                         RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 
@@ -280,7 +280,7 @@ Public Class MachineStateDayPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateDayPeer", "GetSumForDateRange", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 
@@ -316,7 +316,7 @@ Public Class MachineStateDayPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateDayPeer", "GetForDateRange", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 

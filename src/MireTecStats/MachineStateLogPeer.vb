@@ -76,7 +76,7 @@ Public Class MachineStateLogPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateLogPeer", "FromReader", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 
@@ -108,7 +108,7 @@ Public Class MachineStateLogPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateLogPeer", "GetLastState", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 
@@ -166,7 +166,7 @@ Public Class MachineStateLogPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateLogPeer", "Save", 10, _
-                ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                ex.Message, RenvoVan.cLogger.eLogType.Err)
         End Try
 
     End Sub
@@ -214,7 +214,7 @@ Public Class MachineStateLogPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateLogPeer", "GetForDateRange", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 
@@ -263,7 +263,7 @@ Public Class MachineStateLogPeer
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateLogPeer", "GetNotSent", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 
@@ -286,7 +286,7 @@ Public Class MachineStateLogPeer
             Command.ExecuteNonQuery()
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateLogPeer", "MarkSent", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
         End Try
 
     End Sub

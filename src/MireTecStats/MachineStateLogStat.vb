@@ -79,7 +79,7 @@ Public Class MachineStateLogStat
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateLogStat", "UpdateStatistics", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
         End Try
 
     End Sub
@@ -117,7 +117,7 @@ Public Class MachineStateLogStat
 
         Catch ex As Exception
             Logger.Write("MireTecStats", "MachineStateLogStat", "BreakDateInterval", 10, _
-                         ex.Message, RenvoVan.cLogger.eLogType.MessageException)
+                         ex.Message, RenvoVan.cLogger.eLogType.Err)
             Return Nothing
         End Try
 

@@ -34,7 +34,7 @@ Public Class cStats
             Conn = New SQLiteConnection("Data Source=" & Path & "; Version=3; New=True")
             Conn.Open()
         Catch ex As Exception
-            mPublic.Logger.Write("MireTecStats", "cStats", "New", 10, ex.Message, cLogger.eLogType.Error)
+            mPublic.Logger.Write("MireTecStats", "cStats", "New", 10, ex.Message, cLogger.eLogType.Err)
         End Try
 
         s_MachineStateLogPeer = New MachineStateLogPeer()
@@ -52,7 +52,7 @@ Public Class cStats
                 Conn.Close()
                 Conn.Dispose()
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "Dispose", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "Dispose", 10, ex.Message, cLogger.eLogType.Err)
             End Try
         End If
         ' Cleared even when Close or Dispose throws, so a second Dispose call does nothing.
@@ -68,7 +68,7 @@ Public Class cStats
             Command.Connection = Conn
             Return Command
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "CreateCommand", 10, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "CreateCommand", 10, ex.Message, cLogger.eLogType.Err)
             Return Nothing
         End Try
     End Function
@@ -85,20 +85,20 @@ Public Class cStats
             Command.CommandText = "CREATE TABLE IF NOT EXISTS machine_state_log (id INTEGER PRIMARY KEY AUTOINCREMENT, time_enter TIMESTAMP, time_last TIMESTAMP, state TEXT(20))"
             Command.ExecuteNonQuery()
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "CreateTables", 10, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "CreateTables", 10, ex.Message, cLogger.eLogType.Err)
         End Try
 
         Try
             Command.CommandText = "CREATE INDEX IF NOT EXISTS state_enter_idx ON machine_state_log (time_enter)"
             Command.ExecuteNonQuery()
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "CreateTables", 20, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "CreateTables", 20, ex.Message, cLogger.eLogType.Err)
         End Try
         Try
             Command.CommandText = "CREATE INDEX IF NOT EXISTS state_last_idx ON machine_state_log (time_last)"
             Command.ExecuteNonQuery()
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "CreateTables", 30, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "CreateTables", 30, ex.Message, cLogger.eLogType.Err)
         End Try
 
         Try
@@ -106,7 +106,7 @@ Public Class cStats
             Command.CommandText = "CREATE TABLE IF NOT EXISTS machine_state_day (day DATETIME PRIMARY KEY, state_active INTEGER, state_passive INTEGER, state_saving INTEGER, state_offline INTEGER)"
             Command.ExecuteNonQuery()
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "CreateTables", 40, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "CreateTables", 40, ex.Message, cLogger.eLogType.Err)
         End Try
 
         Try
@@ -157,7 +157,7 @@ Public Class cStats
                     AppendState(State, GetUtcDate())
                 End If
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "UpdateState", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "UpdateState", 10, ex.Message, cLogger.eLogType.Err)
             End Try
         End SyncLock
     End Sub
@@ -181,7 +181,7 @@ Public Class cStats
             End If
 
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "HandleStateWasInSaving", 10, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "HandleStateWasInSaving", 10, ex.Message, cLogger.eLogType.Err)
         End Try
     End Sub
 
@@ -207,7 +207,7 @@ Public Class cStats
 
             Me.s_Stats.UpdateStatistics(STATE_OFFLINE, NewState.time_enter, NewState.time_last)
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "HandleStateWasOffline", 10, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "HandleStateWasOffline", 10, ex.Message, cLogger.eLogType.Err)
         End Try
     End Sub
 
@@ -228,7 +228,7 @@ Public Class cStats
             Me.s_Stats.UpdateStatistics(LastState.state, TimeLast, LastState.time_last)
 
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "HandleStateExtended", 10, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "HandleStateExtended", 10, ex.Message, cLogger.eLogType.Err)
         End Try
     End Sub
 
@@ -252,7 +252,7 @@ Public Class cStats
             Me.s_Stats.UpdateStatistics(LastState.state, TimeLast, LastState.time_last)
 
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "HandleStateChanged", 10, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "HandleStateChanged", 10, ex.Message, cLogger.eLogType.Err)
         End Try
     End Sub
 
@@ -271,7 +271,7 @@ Public Class cStats
             s_MachineStateLogPeer.Save(NewState)
 
         Catch ex As Exception
-            Logger.Write("MireTecStats", "cStats", "AppendState", 10, ex.Message, cLogger.eLogType.Error)
+            Logger.Write("MireTecStats", "cStats", "AppendState", 10, ex.Message, cLogger.eLogType.Err)
         End Try
     End Sub
 
@@ -284,7 +284,7 @@ Public Class cStats
                 Dim Peer As New MachineStateDayPeer()
                 Return Peer.GetForDay(Day)
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "GetStatsSumForDay", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "GetStatsSumForDay", 10, ex.Message, cLogger.eLogType.Err)
                 Return Nothing
             End Try
         End SyncLock
@@ -299,7 +299,7 @@ Public Class cStats
                 Dim Peer As New MachineStateDayPeer()
                 Return Peer.GetSumForDateRange(FromDay, ToDay)
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "GetStatsSumForDateRange", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "GetStatsSumForDateRange", 10, ex.Message, cLogger.eLogType.Err)
                 Return Nothing
             End Try
         End SyncLock
@@ -315,7 +315,7 @@ Public Class cStats
 
                 Return Peer.GetForDateRange(FromDay, ToDay).ToArray
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "GetStatsSumForDateRange", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "GetStatsSumForDateRange", 10, ex.Message, cLogger.eLogType.Err)
                 Return Nothing
             End Try
         End SyncLock
@@ -333,7 +333,7 @@ Public Class cStats
                 ' for both.
                 Return Peer.GetForDateRange(FromDay).ToArray
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "GetStatIntervalsForDateRange", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "GetStatIntervalsForDateRange", 10, ex.Message, cLogger.eLogType.Err)
                 Return Nothing
             End Try
         End SyncLock
@@ -350,7 +350,7 @@ Public Class cStats
                 ' pending.
                 Return Peer.GetNotSent().ToArray
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "GetNotSentStatIntervals", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "GetNotSentStatIntervals", 10, ex.Message, cLogger.eLogType.Err)
                 Return Nothing
             End Try
         End SyncLock
@@ -367,7 +367,7 @@ Public Class cStats
                 ' True only means MarkSent threw no exception.
                 Return True
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "MarkSentStatIntervals", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "MarkSentStatIntervals", 10, ex.Message, cLogger.eLogType.Err)
                 Return False
             End Try
         End SyncLock
@@ -382,7 +382,7 @@ Public Class cStats
                 Dim Peer As New MachineStateDayPeer()
                 Return Peer.GetFullSum()
             Catch ex As Exception
-                Logger.Write("MireTecStats", "cStats", "GetStatsSumTotal", 10, ex.Message, cLogger.eLogType.Error)
+                Logger.Write("MireTecStats", "cStats", "GetStatsSumTotal", 10, ex.Message, cLogger.eLogType.Err)
                 Return Nothing
             End Try
         End SyncLock

@@ -7,9 +7,6 @@ Public Enum eLogType
     Info = 1
     Err = 2
     All = 3
-    ErrorsAndInfos = All
-    MessageException = Err
-    [Error] = Err
 End Enum
 #End Region
 

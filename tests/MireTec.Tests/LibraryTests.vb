@@ -14,8 +14,8 @@ Public Class LibraryTests
         Dim l_File As String = TempFolder() & "sub/test.log"
         Dim l_Logger As New RenvoVan.cLogger(l_File, RenvoVan.cLogger.eLogType.Err)
         l_Logger.Write("skipped", RenvoVan.cLogger.eLogType.Info)
-        l_Logger.Write("A", "C", "P", 7, "kept", RenvoVan.cLogger.eLogType.Error)
-        l_Logger.LogType = RenvoVan.cLogger.eLogType.ErrorsAndInfos
+        l_Logger.Write("A", "C", "P", 7, "kept", RenvoVan.cLogger.eLogType.Err)
+        l_Logger.LogType = RenvoVan.cLogger.eLogType.All
         l_Logger.Write("info", RenvoVan.cLogger.eLogType.Info)
         l_Logger.Dispose()
         Dim l_Lines() As String = File.ReadAllLines(l_File)
