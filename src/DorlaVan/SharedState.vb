@@ -14,14 +14,6 @@ Module SharedState
   Public ServiceController As System.ServiceProcess.ServiceController = Nothing
   Public Language As PellaRio.cLanguage = Nothing
   ''' <summary>
-  ''' The tools under the name the main window uses.
-  ''' </summary>
-  Public ReadOnly Property Tls() As MireTecTools.cTools
-    Get
-      Return Tools
-    End Get
-  End Property
-  ''' <summary>
   ''' All state flags start False.
   ''' </summary>
   Public IsStarted As Boolean = False

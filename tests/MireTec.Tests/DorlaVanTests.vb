@@ -88,7 +88,7 @@ Public Class DorlaVanTests
     Public Sub AboutAndServiceStatus_CloseWithTheirButtons()
         Dim l_Main = OpenMain()
         l_Main.mnuAbout.PerformClick()
-        Dim l_About As DorlaVan.frmAbout = DorlaVan.Forms.frmAbout
+        Dim l_About As DorlaVan.frmAbout = Application.OpenForms.OfType(Of DorlaVan.frmAbout)().Single()
         Assert.True(l_About.Visible)
         l_About.btnClose.PerformClick()
         Assert.Equal(DialogResult.OK, l_About.DialogResult)

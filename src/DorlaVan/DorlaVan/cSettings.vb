@@ -115,20 +115,5 @@ Public Class cSettings
         xml.Save(mSavedSettingsPath)
     End Sub
 
-    ''' <summary>
-    ''' The settings the main window reads as its basic settings are these.
-    ''' </summary>
-    Public ReadOnly Property BasicSettings() As cSettings
-        Get
-            Return Me
-        End Get
-    End Property
-
-    Public ReadOnly Property MinimizeToTray() As Boolean
-        Get
-            Return CloseToTray
-        End Get
-    End Property
-
 End Class
 End Namespace

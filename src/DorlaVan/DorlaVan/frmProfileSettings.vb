@@ -93,8 +93,8 @@ Public Class frmProfileSettings
     Private Sub sysdefault(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
 
         If MessageBox.Show( _
-           Msgs.GetMsg("save_msg1"), _
-           Msgs.GetMsg("save_msg_title1"), _
+           Language.TranslateString("save_msg1"), _
+           Language.TranslateString("save_msg_title1"), _
            MessageBoxButtons.OKCancel, _
            MessageBoxIcon.Warning _
         ) = Windows.Forms.DialogResult.OK Then

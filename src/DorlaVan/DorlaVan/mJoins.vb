@@ -16,17 +16,9 @@ Module Logging
 End Module
 
 ''' <summary>
-''' The settings the forms read, SharedState.Settings.
+''' Saving SharedState.Settings.
 ''' </summary>
 Module Settings
-    Public Function GetUserSettings() As cSettings
-        Return SharedState.Settings
-    End Function
-
-    Public Function GetControlPanelSettings() As cSettings
-        Return SharedState.Settings
-    End Function
-
     ''' <summary>
     ''' True when the settings were saved.
     ''' </summary>
@@ -38,32 +30,6 @@ Module Settings
             Logging.Exception(ex)
             Return False
         End Try
-    End Function
-End Module
-
-''' <summary>
-''' The program's forms, under the names the main window uses.
-''' </summary>
-Module Forms
-    Public ReadOnly Property frmLogin() As frmActivation
-        Get
-            Return My.Forms.frmActivation
-        End Get
-    End Property
-
-    Public ReadOnly Property frmAbout() As frmAbout
-        Get
-            Return My.Forms.frmAbout
-        End Get
-    End Property
-End Module
-
-''' <summary>
-''' Texts of the chosen language.
-''' </summary>
-Module Msgs
-    Public Function GetMsg(ByVal Key As String) As String
-        Return SharedState.Language.TranslateString(Key)
     End Function
 End Module
 
