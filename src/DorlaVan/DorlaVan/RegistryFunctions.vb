@@ -1,38 +1,6 @@
 Imports Microsoft.Win32
 
 Namespace DorlaVan
-
-''' <summary>
-''' Writes to the program's log, SharedState.Logger.
-''' </summary>
-Module Logging
-    Public Sub WriteLine(ByVal Message As String)
-        If SharedState.Logger IsNot Nothing Then SharedState.Logger.Write(Message, RenvoVan.cLogger.eLogType.Info)
-    End Sub
-
-    Public Sub Exception(ByVal ex As System.Exception)
-        If SharedState.Logger IsNot Nothing Then SharedState.Logger.Write(ex.ToString(), RenvoVan.cLogger.eLogType.Err)
-    End Sub
-End Module
-
-''' <summary>
-''' Saving SharedState.Settings.
-''' </summary>
-Module Settings
-    ''' <summary>
-    ''' True when the settings were saved.
-    ''' </summary>
-    Public Function SaveSettings() As Boolean
-        Try
-            SharedState.Settings.Save()
-            Return True
-        Catch ex As System.Exception
-            Logging.Exception(ex)
-            Return False
-        End Try
-    End Function
-End Module
-
 ''' <summary>
 ''' The HKLM Run value "DorlaVan" that starts the program with Windows (and that MireTecCleanUp
 ''' deletes), following cSettings.RunOnStartup.
@@ -67,22 +35,6 @@ Module RegistryFunctions
         Catch ex As System.Exception
             Logging.Exception(ex)
         End Try
-    End Sub
-End Module
-
-End Namespace
-
-Namespace DorlaVan.Web
-''' <summary>
-''' Opens web pages in the user's browser.
-''' </summary>
-Module BrowserHost
-    ''' <summary>
-    ''' Opens URL in the default browser through explorer.exe; Target names the caller's link and is
-    ''' not used.
-    ''' </summary>
-    Public Sub NavLaunchURL(ByVal Target As String, ByVal URL As String)
-        Process.Start("explorer.exe", URL)
     End Sub
 End Module
 End Namespace
