@@ -13,7 +13,7 @@ Public Class cProfile
     Private p_Color As Integer = 0
     'Powerdown options
     Private p_MonitorPowerdown As Boolean = False
-    Private p_MonitorPowedownTimeout As Integer = 0
+    Private p_MonitorPowerdownTimeout As Integer = 0
     Private p_SystemPowerdown As Boolean = False
     Private p_SystemPowerdownTimeout As Integer = 0
     ''' <summary>
@@ -21,7 +21,7 @@ Public Class cProfile
     ''' </summary>
     Private p_ShutdownMode As ProfileShutdownMode = cProfile.ProfileShutdownMode.Unknown
     Private p_Editable As Boolean = False
-    Private p_MonitorPowedownTimeoutAcOffline As Integer = 0
+    Private p_MonitorPowerdownTimeoutAcOffline As Integer = 0
     Private p_SystemPowerdownTimeoutAcOffline As Integer = 0
 #End Region
 
@@ -33,17 +33,17 @@ Public Class cProfile
 
     End Sub
 
-    Public Sub New(ByVal pName As String, ByVal pKey As String, ByVal pColor As Integer, ByVal pMonitorPowerdown As Boolean, ByVal pMonitorPowedownTimeout As Integer, ByVal pSystemPowerdown As Boolean, ByVal pSystemPowerdownTimeout As Integer, ByVal pShutdownMode As ProfileShutdownMode, ByVal pEditable As Boolean, ByVal pMonitorPowedownTimeoutAcOffline As Integer, ByVal pSystemPowerdownTimeoutAcOffline As Integer)
+    Public Sub New(ByVal pName As String, ByVal pKey As String, ByVal pColor As Integer, ByVal pMonitorPowerdown As Boolean, ByVal pMonitorPowerdownTimeout As Integer, ByVal pSystemPowerdown As Boolean, ByVal pSystemPowerdownTimeout As Integer, ByVal pShutdownMode As ProfileShutdownMode, ByVal pEditable As Boolean, ByVal pMonitorPowerdownTimeoutAcOffline As Integer, ByVal pSystemPowerdownTimeoutAcOffline As Integer)
         p_Name = pName
         p_Key = pKey
         p_Color = pColor
         p_MonitorPowerdown = pMonitorPowerdown
-        p_MonitorPowedownTimeout = pMonitorPowedownTimeout
+        p_MonitorPowerdownTimeout = pMonitorPowerdownTimeout
         p_SystemPowerdown = pSystemPowerdown
         p_SystemPowerdownTimeout = pSystemPowerdownTimeout
         p_ShutdownMode = pShutdownMode
         p_Editable = pEditable
-        p_MonitorPowedownTimeoutAcOffline = pMonitorPowedownTimeoutAcOffline
+        p_MonitorPowerdownTimeoutAcOffline = pMonitorPowerdownTimeoutAcOffline
         p_SystemPowerdownTimeoutAcOffline = pSystemPowerdownTimeoutAcOffline
     End Sub
 #End Region
@@ -143,22 +143,18 @@ Public Class cProfile
         End Set
     End Property
 
-    ''' <summary>
-    ''' The element name is spelled differently from the property. Stored files depend on the
-    ''' element name, not the property name.
-    ''' </summary>
     <Category("Options")> _
     <DisplayName("Monitor Powerdown Timeout")> _
     <Description("Monitor powerdown interval (in seconds).")> _
     <System.Xml.Serialization.XmlElement(ElementName:="MonitorPowerdownTimeout")> _
     <Browsable(True)> _
     <[ReadOnly](False)> _
-    Public Property MonitorPowedownTimeout() As Integer
+    Public Property MonitorPowerdownTimeout() As Integer
         Get
-            Return p_MonitorPowedownTimeout
+            Return p_MonitorPowerdownTimeout
         End Get
         Set(ByVal Value As Integer)
-            p_MonitorPowedownTimeout = Value
+            p_MonitorPowerdownTimeout = Value
         End Set
     End Property
 
@@ -168,12 +164,12 @@ Public Class cProfile
     <Description("Monitor powerdown interval (in seconds) when AC offline.")> _
     <DisplayName("Monitor Powerdown Timeout AC offline")> _
     <Browsable(True)> _
-    Public Property MonitorPowedownTimeoutAcOffline() As Integer
+    Public Property MonitorPowerdownTimeoutAcOffline() As Integer
         Get
-            Return p_MonitorPowedownTimeoutAcOffline
+            Return p_MonitorPowerdownTimeoutAcOffline
         End Get
         Set(ByVal Value As Integer)
-            p_MonitorPowedownTimeoutAcOffline = Value
+            p_MonitorPowerdownTimeoutAcOffline = Value
         End Set
     End Property
 

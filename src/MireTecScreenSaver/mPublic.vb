@@ -78,7 +78,7 @@ Module mPublic
     Public Function IsUserActive() As Boolean
 
         Dim MyKey As RegistryKey
-        Dim MytKey As RegistryKey
+        Dim MireTecKey As RegistryKey
         Dim UserActive As Boolean
         Dim UserActiveTimeStamp As Long
         Dim LastActivity As Long
@@ -86,19 +86,19 @@ Module mPublic
         Try
 
             MyKey = Registry.LocalMachine
-            MytKey = MyKey.OpenSubKey("SOFTWARE\MireTec\", False)
+            MireTecKey = MyKey.OpenSubKey("SOFTWARE\MireTec\", False)
 
-            If MytKey Is Nothing Then
+            If MireTecKey Is Nothing Then
                 Return False
             Else
 
-                UserActive = MytKey.GetValue("UserActive")
+                UserActive = MireTecKey.GetValue("UserActive")
 
                 ' Val gives 0 for a missing or non-numeric value; the number is read as ticks, so
                 ' 0 means the year 1 and counts as inactive.
-                UserActiveTimeStamp = Val(MytKey.GetValue("UserActiveTimeStamp"))
+                UserActiveTimeStamp = Val(MireTecKey.GetValue("UserActiveTimeStamp"))
                 ' Closed at once, so the next tick reads the values the agent has written since.
-                MytKey.Close()
+                MireTecKey.Close()
 
                 If UserActive Then
 

@@ -24,7 +24,7 @@ Public Class cStats
     '==============================================================================
     'Konstruktor
     '==============================================================================
-    Public Sub New(Path As String, OfflineTreshold As Integer, Logger As cLogger)
+    Public Sub New(Path As String, OfflineThreshold As Integer, Logger As cLogger)
         ' Set first so that a failure to open the connection can already be logged.
         mPublic.Logger = Logger
 

@@ -120,20 +120,20 @@ Public Class cLanguage
         Return GetText(Key)
     End Function
 
-    Public Function GetLanguangeItems() As ArrayList
+    Public Function GetLanguageItems() As ArrayList
         Dim LItems As ArrayList = New ArrayList
         ' Names are shown in the current language. Any Id other than EN or SI gives an empty list.
         Select Case (Me.Id)
 
             Case "EN"
 
-                LItems.Add(New cLanguangeItem("English", "EN"))
-                LItems.Add(New cLanguangeItem("Slovene", "SI"))
+                LItems.Add(New cLanguageItem("English", "EN"))
+                LItems.Add(New cLanguageItem("Slovene", "SI"))
 
             Case "SI"
 
-                LItems.Add(New cLanguangeItem("Angleško", "EN"))
-                LItems.Add(New cLanguangeItem("Slovensko", "SI"))
+                LItems.Add(New cLanguageItem("Angleško", "EN"))
+                LItems.Add(New cLanguageItem("Slovensko", "SI"))
 
         End Select
 
@@ -207,16 +207,16 @@ Public Class cLanguage
             Dim BufferLength As Integer = 256
 
             ' Define a data buffer
-            Dim DataBebug As Byte() = New Byte(BufferLength) {}
+            Dim DataBuffer As Byte() = New Byte(BufferLength) {}
             ' Read the data from the stream object into the bytes data buffer object.
-            HasReadBytes = readStream.Read(DataBebug, 0, BufferLength)
+            HasReadBytes = readStream.Read(DataBuffer, 0, BufferLength)
 
             ' Loop to output the file.
             While HasReadBytes > 0
                 ' Write the data portion to the output Stream.
-                writeStream.Write(DataBebug, 0, HasReadBytes)
+                writeStream.Write(DataBuffer, 0, HasReadBytes)
                 ' Read the data from the input Stream.
-                HasReadBytes = readStream.Read(DataBebug, 0, BufferLength)
+                HasReadBytes = readStream.Read(DataBuffer, 0, BufferLength)
             End While
 
             ' Both streams are closed here, so callers cannot use them afterwards.
@@ -270,7 +270,7 @@ Public Class cLanguage
 
 End Class
 
-Public Class cLanguangeItem
+Public Class cLanguageItem
     Public Name As String = Nothing
     Public Id As String = Nothing
 

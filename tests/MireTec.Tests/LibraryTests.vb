@@ -66,7 +66,7 @@ Public Class LibraryTests
         Dim l_Manager = NewManager(l_Folder)
         l_Manager.Load()
         Assert.Equal(3, l_Manager.Profiles.Count)
-        l_Manager.GetProfile("maxsaver").MonitorPowedownTimeout = 77
+        l_Manager.GetProfile("maxsaver").MonitorPowerdownTimeout = 77
         l_Manager.SetProfile(7, 23, "maxsaver")
         l_Manager.Save()
         l_Manager.Dispose()
@@ -76,7 +76,7 @@ Public Class LibraryTests
         l_Loaded.Load()
         Assert.Equal(3, l_Loaded.Profiles.Count)
         Assert.Equal("maxsaver", l_Loaded.GetProfile(7, 23).Key)
-        Assert.Equal(77, l_Loaded.GetProfile(7, 23).MonitorPowedownTimeout)
+        Assert.Equal(77, l_Loaded.GetProfile(7, 23).MonitorPowerdownTimeout)
         Assert.Equal("default", l_Loaded.GetProfile(1, 0).Key)
         l_Loaded.Dispose()
     End Sub

@@ -12,7 +12,7 @@ Module RegistryFunctions
     ''' <summary>
     ''' Writes the Run value when the program is to run on startup.
     ''' </summary>
-    Public Sub RunSplashScreen()
+    Public Sub RegisterRunOnStartup()
         Try
             If Not SharedState.Settings.RunOnStartup Then Exit Sub
             Using l_Key As RegistryKey = Registry.LocalMachine.CreateSubKey(RUN_KEY)
@@ -26,7 +26,7 @@ Module RegistryFunctions
     ''' <summary>
     ''' Removes the Run value when the program is not to run on startup.
     ''' </summary>
-    Public Sub UnregisterSplashAndStart()
+    Public Sub UnregisterRunOnStartup()
         Try
             If SharedState.Settings.RunOnStartup Then Exit Sub
             Using l_Key As RegistryKey = Registry.LocalMachine.OpenSubKey(RUN_KEY, True)

@@ -29,7 +29,7 @@ Public Class frmProfileSettings
 
         ' Values outside 0 to 999 minutes throw on assignment. A stored 0 still shows as 0, because
         ' assigning the control's current value raises no ValueChanged, so checknull does not run.
-        numMonitorTimeout.Value = Me.Profile.MonitorPowedownTimeout \ 60
+        numMonitorTimeout.Value = Me.Profile.MonitorPowerdownTimeout \ 60
         chkTurnOffMonitor.Checked = Me.Profile.MonitorPowerdown
         numSystemTimeout.Value = Me.Profile.SystemPowerdownTimeout \ 60
         chkTurnOffSystem.Checked = Me.Profile.SystemPowerdown
@@ -38,7 +38,7 @@ Public Class frmProfileSettings
         rbHibernate.Checked = Me.Profile.ShutdownMode = cProfile.ProfileShutdownMode.Hibernate
         rbSleep.Checked = Not Me.Profile.ShutdownMode = cProfile.ProfileShutdownMode.Hibernate
 
-        numMonitorTimeoutAcOffline.Value = Me.Profile.MonitorPowedownTimeoutAcOffline \ 60
+        numMonitorTimeoutAcOffline.Value = Me.Profile.MonitorPowerdownTimeoutAcOffline \ 60
         numSystemTimeoutAcOffline.Value = Me.Profile.SystemPowerdownTimeoutAcOffline \ 60
 
     End Sub
@@ -61,14 +61,14 @@ Public Class frmProfileSettings
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        Me.Profile.MonitorPowedownTimeout = CInt(numMonitorTimeout.Value) * 60
+        Me.Profile.MonitorPowerdownTimeout = CInt(numMonitorTimeout.Value) * 60
         Me.Profile.MonitorPowerdown = chkTurnOffMonitor.Checked
         Me.Profile.SystemPowerdownTimeout = CInt(numSystemTimeout.Value) * 60
         Me.Profile.SystemPowerdown = chkTurnOffSystem.Checked
         ' Sleep is not stored; it is implied by hibernate being false.
         Me.Profile.ShutdownMode = If(rbHibernate.Checked, cProfile.ProfileShutdownMode.Hibernate, cProfile.ProfileShutdownMode.Standby)
 
-        Me.Profile.MonitorPowedownTimeoutAcOffline = CInt(numMonitorTimeoutAcOffline.Value) * 60
+        Me.Profile.MonitorPowerdownTimeoutAcOffline = CInt(numMonitorTimeoutAcOffline.Value) * 60
         Me.Profile.SystemPowerdownTimeoutAcOffline = CInt(numSystemTimeoutAcOffline.Value) * 60
 
         ' Save runs before DialogResult is set, so if it throws the result stays unset.
@@ -90,7 +90,7 @@ Public Class frmProfileSettings
 
 #End Region
 
-    Private Sub sysdefault(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
+    Private Sub btnDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
 
         If MessageBox.Show( _
            Language.TranslateString("save_msg1"), _
@@ -103,8 +103,8 @@ Public Class frmProfileSettings
             ' defaults. Nothing is saved unless OK is pressed, and OK rewrites these values from
             ' the controls. The hibernate choice on screen is not reset.
             Me.Profile = MireTecProfiles.ProfileManager.GetProfileWithDefaultValues(Me.Profile.Key)
-            Me.Profile.MonitorPowedownTimeout = 10 * 60
-            Me.Profile.MonitorPowedownTimeoutAcOffline = 10 * 60
+            Me.Profile.MonitorPowerdownTimeout = 10 * 60
+            Me.Profile.MonitorPowerdownTimeoutAcOffline = 10 * 60
             Me.Profile.SystemPowerdownTimeout = 60 * 60
             Me.Profile.SystemPowerdownTimeoutAcOffline = 60 * 60
             Me.Profile.SystemPowerdown = True
@@ -130,7 +130,7 @@ Public Class frmProfileSettings
         End If
     End Sub
 
-    Private Sub uncheck(ByVal sender As Object, ByVal e As System.EventArgs) Handles numMonitorTimeout.Enter, numMonitorTimeout.GotFocus, _
+    Private Sub SelectFirstDigit(ByVal sender As Object, ByVal e As System.EventArgs) Handles numMonitorTimeout.Enter, numMonitorTimeout.GotFocus, _
                                                                                      numSystemTimeout.Enter, numSystemTimeout.GotFocus, _
                                                                                      numMonitorTimeoutAcOffline.Enter, numMonitorTimeoutAcOffline.GotFocus, _
                                                                                      numSystemTimeoutAcOffline.Enter, numSystemTimeoutAcOffline.GotFocus

@@ -152,7 +152,7 @@ Public Class frmMain
         Dim l_OnBattery As Boolean = _tools.GetAcLineStatus() = 0
 
         If l_Profile.MonitorPowerdown AndAlso PowerDown = MireTecSharedComm.cSharedComm.PowerdownState.None _
-            AndAlso l_Idle > If(l_OnBattery, l_Profile.MonitorPowedownTimeoutAcOffline, l_Profile.MonitorPowedownTimeout) Then
+            AndAlso l_Idle > If(l_OnBattery, l_Profile.MonitorPowerdownTimeoutAcOffline, l_Profile.MonitorPowerdownTimeout) Then
             _tools.TurnOffMonitor()
             PowerDown = MireTecSharedComm.cSharedComm.PowerdownState.MonitorOff
         End If

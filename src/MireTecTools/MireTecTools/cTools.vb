@@ -325,7 +325,7 @@ Public Class cTools
     ''' <summary>
     ''' Whether the program runs with administrator rights.
     ''' </summary>
-    Public Function RestartedAsAdmin() As Boolean
+    Public Function RunsAsAdmin() As Boolean
         Try
             Return New System.Security.Principal.WindowsPrincipal(System.Security.Principal.WindowsIdentity.GetCurrent()).IsInRole(System.Security.Principal.WindowsBuiltInRole.Administrator)
         Catch ex As Exception
