@@ -1,5 +1,4 @@
 using System;
-using Microsoft.VisualBasic;
 using System.Diagnostics;
 using Microsoft.Win32;
 
@@ -10,12 +9,10 @@ namespace MireTecCleanUp
         static void CloseAgents()
         {
             Process[] RProcs;
-            Process RProc;
 
             try {
                 RProcs = Process.GetProcessesByName("MireTecAgent");
-                foreach (var RProc_loopVariable in RProcs) {
-                    RProc = RProc_loopVariable;
+                foreach (Process RProc in RProcs) {
                     try {
                         // Each Kill has its own catch, so a process that has already exited or is
                         // refused still lets the rest be stopped.
@@ -30,12 +27,10 @@ namespace MireTecCleanUp
         static void CloseUI()
         {
             Process[] RProcs;
-            Process RProc;
 
             try {
                 RProcs = Process.GetProcessesByName("DorlaVan");
-                foreach (var RProc_loopVariable in RProcs) {
-                    RProc = RProc_loopVariable;
+                foreach (Process RProc in RProcs) {
                     try {
                         RProc.Kill();
                     } catch (Exception Exp) {
@@ -84,7 +79,7 @@ namespace MireTecCleanUp
             RArg = Args[0].ToUpperInvariant();
             // Upper-casing first makes the match case-insensitive: any casing of the literal is
             // accepted, and anything else exits without doing anything.
-            if ((RArg ?? "") != ("UNINSTALLLLL" ?? ""))
+            if (RArg != "UNINSTALLLLL")
                 return;
 
             CloseAgents();

@@ -121,7 +121,7 @@ Public Class cProfile
         Get
             ' FromArgb returns an unnamed colour. It therefore compares unequal to a named colour
             ' such as Color.Red even when the ARGB values match.
-            Return System.Drawing.Color.FromArgb(CType(p_Color, Integer))
+            Return System.Drawing.Color.FromArgb(p_Color)
         End Get
         Set(ByVal Value As System.Drawing.Color)
             p_Color = Value.ToArgb
@@ -390,11 +390,9 @@ Public Class cProfileManager
             Case "easysaver"
                 ' Timeouts are in seconds: 600 s is 10 minutes for the monitor and 1800 s is 30
                 ' minutes for the system on mains. On battery they are 300 s and 900 s.
-                Dim _p As cProfile = New cProfile("Normal Saving", "easysaver", System.Drawing.Color.LightGreen.ToArgb, True, 600, True, 1800, cProfile.ProfileShutdownMode.Hibernate, True, 300, 900)
-                Return _p
+                Return New cProfile("Normal Saving", "easysaver", System.Drawing.Color.LightGreen.ToArgb, True, 600, True, 1800, cProfile.ProfileShutdownMode.Hibernate, True, 300, 900)
             Case "maxsaver"
-                Dim _p As cProfile = New cProfile("Intensive Saving", "maxsaver", System.Drawing.Color.Green.ToArgb, True, 420, True, 900, cProfile.ProfileShutdownMode.Hibernate, True, 180, 420)
-                Return _p
+                Return New cProfile("Intensive Saving", "maxsaver", System.Drawing.Color.Green.ToArgb, True, 420, True, 900, cProfile.ProfileShutdownMode.Hibernate, True, 180, 420)
         End Select
 
         Return Nothing
@@ -562,8 +560,7 @@ Public Class cProfileManager
                 Dim readerSettings As New System.Xml.XmlReaderSettings()
                 readerSettings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
                 readerSettings.XmlResolver = Nothing
-                Dim _p As cProfile = CType(s.Deserialize(System.Xml.XmlReader.Create(FS, readerSettings)), cProfile)
-                Return _p
+                Return CType(s.Deserialize(System.Xml.XmlReader.Create(FS, readerSettings)), cProfile)
             End Using
         Catch ex As System.Exception
             pm_Logger.Write("MireTecProfiles", "cProfileManager", "LoadProfile", 20, ex.Message, RenvoVan.cLogger.eLogType.All)

@@ -105,12 +105,11 @@ Public Class MachineStateLogStat
 
                 ' A day part ends at the next midnight, where the next part starts.
                 Dim TmpDate As DateTime = TimeStart.Date.AddDays(1)
-                Dim NextDayStart As DateTime = TmpDate
 
                 Result.Add(TimeStart)
                 Result.Add(TmpDate)
 
-                TimeStart = NextDayStart
+                TimeStart = TmpDate
             End While
 
             Return Result

@@ -183,7 +183,7 @@ Public Class cLanguage
         Try
 
             'Assembly name
-            Dim nSpace As String = Assembly.GetExecutingAssembly.GetName.Name.ToString()
+            Dim nSpace As String = Assembly.GetExecutingAssembly.GetName.Name
 
             'Embedded resource
             str = Assembly.GetExecutingAssembly.GetManifestResourceStream(nSpace + "." + resName)

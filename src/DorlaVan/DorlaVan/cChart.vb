@@ -1,6 +1,6 @@
 Namespace DorlaVan
 ''' <summary>
-''' One slice of a pie chart: its label, its value, and the pen and brush it is drawn with.
+''' Draws the statistics: a pie chart, or a text where there is nothing to chart.
 ''' </summary>
 Public Class cChart
 
@@ -57,6 +57,9 @@ Public Class cChart
 
 End Class
 
+''' <summary>
+''' One slice of a pie chart: its label, its value, and the pen and brush it is drawn with.
+''' </summary>
 Public Class cPie
     Private mName As String
     Private mValue As Double

@@ -138,7 +138,7 @@ Public Class cTools
 #Region " Screen Functions "
     Public Function TurnOffMonitor() As Boolean
         Try
-            SendMessage(HWND_BROADCAST, WM_SYSCOMMAND, CInt(SC_MONITORPOWER), CInt(MONITOR_OFF))
+            SendMessage(HWND_BROADCAST, WM_SYSCOMMAND, SC_MONITORPOWER, MONITOR_OFF)
             Return True
         Catch ex As Exception
             lastException = ex
@@ -209,7 +209,7 @@ Public Class cTools
             If Not LookupPrivilegeValue(Nothing, SE_SHUTDOWN_NAME, l_Privileges.Luid) Then Return False
             l_Privileges.PrivilegeCount = 1
             l_Privileges.Attributes = SE_PRIVILEGE_ENABLED
-            Return AdjustTokenPrivileges(l_Token, False, l_Privileges, CInt(TOKEN_PRIVILEGES_SIZE), IntPtr.Zero, IntPtr.Zero)
+            Return AdjustTokenPrivileges(l_Token, False, l_Privileges, TOKEN_PRIVILEGES_SIZE, IntPtr.Zero, IntPtr.Zero)
         Catch ex As Exception
             lastException = ex
             Return False
@@ -320,9 +320,6 @@ Public Class cTools
     End Function
 
     ''' <summary>
-    ''' 1 with a battery, 0 without, -1 when unknown or on failure.
-    ''' </summary>
-    ''' <summary>
     ''' Whether the program runs with administrator rights.
     ''' </summary>
     Public Function RunsAsAdmin() As Boolean
@@ -341,6 +338,9 @@ Public Class cTools
         Return Reflection.Assembly.GetEntryAssembly().GetName().Version.ToString()
     End Function
 
+    ''' <summary>
+    ''' 1 with a battery, 0 without, -1 when unknown or on failure.
+    ''' </summary>
     Public Function IsBatteryPresent() As Integer
         Try
             Dim l_Status As New SystemPowerStatus
@@ -358,13 +358,13 @@ Public Class cTools
 #End Region
 #Region " Constants "
 
-    Private Const TOKEN_PRIVILEGES_SIZE As Long = 16
-    Private Const SC_MONITORPOWER As Long = &HF170    ' 61808
+    Private Const TOKEN_PRIVILEGES_SIZE As Integer = 16
+    Private Const SC_MONITORPOWER As Integer = &HF170    ' 61808
     Private Const HWND_BROADCAST As Integer = &HFFFF  ' 65535
     ''' <summary>
     ''' Sent as lParam with WM_SYSCOMMAND and SC_MONITORPOWER, 2 selects display off.
     ''' </summary>
-    Private Const MONITOR_OFF As Long = 2
+    Private Const MONITOR_OFF As Integer = 2
     Private Const WM_SYSCOMMAND As Integer = &H112    ' 274
     Private Const SE_PRIVILEGE_ENABLED As Integer = 2
     ''' <summary>
